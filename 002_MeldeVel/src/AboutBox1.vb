@@ -1,0 +1,30 @@
+Public NotInheritable Class AboutBox1
+
+    Private Sub AboutBox1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Set the title of the form.
+        Dim applicationTitle As String
+        ' VB string comparison treats Nothing as "", so an unset title also falls back to the
+        ' assembly name.
+        If My.Application.Info.Title <> "" Then
+            applicationTitle = My.Application.Info.Title
+        Else
+            ' Everything after the last dot is dropped, so a dotted assembly name is shortened.
+            applicationTitle = System.IO.Path.GetFileNameWithoutExtension(My.Application.Info.AssemblyName)
+        End If
+        Me.Text = String.Format("About {0}", applicationTitle)
+        ' Initialize all of the text displayed on the About Box.
+        Me.LabelProductName.Text = My.Application.Info.ProductName
+        Me.LabelVersion.Text = String.Format("Version {0}.{1:00}.{2:00}.{3:00}", My.Application.Info.Version.Major, My.Application.Info.Version.Minor, My.Application.Info.Version.Build, My.Application.Info.Version.Revision)
+        Me.LabelCopyright.Text = My.Application.Info.Copyright
+        Me.LabelCompanyName.Text = My.Application.Info.CompanyName
+        Me.TextBoxDescription.Text = My.Application.Info.Description
+    End Sub
+
+    Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
+        Me.Close()
+    End Sub
+
+    Private Sub LogoPictureBox_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogoPictureBox.Click
+
+    End Sub
+End Class
