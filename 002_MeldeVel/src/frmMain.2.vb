@@ -17,7 +17,7 @@ Partial Public Class frmMain
     Private WithEvents dWatcher As System.Management.ManagementEventWatcher
 
 #Region "Form Events"
-    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'set up event watchers for USB devices
         Start_USB_Watcher()
 
@@ -58,6 +58,7 @@ Partial Public Class frmMain
             tcc(i).AmbUnits = TD(i).AmbUnits
             tcc(i).ContextMenuStrip = cmsChannel
             tcc(i).Name = "Tcc" & Format(i)
+            tcc(i).TabIndex = i
             tcc(i).ColorCode = TCColorCode
         Next
 
@@ -97,7 +98,7 @@ Partial Public Class frmMain
         SplashScreen2.lblStatus.Refresh()
         TLP1.Visible = True
     End Sub
-    Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         ' The window becomes sizable only after the splash screen is gone.
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         SplashScreen2.Visible = False
@@ -120,7 +121,7 @@ Partial Public Class frmMain
     ''' Closing first gives the serial threads up to two seconds to finish, then stops the USB
     ''' watchers, and only after that asks about unsaved data.
     ''' </summary>
-    Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         'allow 2 seconds to close any serial ports
         tmrRsp.Interval = 2000
         tmrRsp.Start()
@@ -211,6 +212,20 @@ Partial Public Class frmMain
             b = True
             If BlinkLog Then lblStatusLog.ForeColor = lblStatusLog.BackColor
         End If
+    End Sub
+    Private Sub tmrDTO_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrDTO.Tick
+        lblStatus.Text = Now.ToString("g")
+    End Sub
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If dlgConfigureChart.ShowDialog = Windows.Forms.DialogResult.OK Then
+            Call SetLeftAxisLimits(LeftAxis.Min, LeftAxis.Max)
+            Call SetRightAxisLimits(RightAxis.Min, RightAxis.Max)
+            Call FixAxisTitles()
+            PutSettings()
+        End If
+    End Sub
+    Private Sub CheckForUpdatesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckForUpdatesToolStripMenuItem.Click
+        UpdatesForm.ShowDialog()
     End Sub
     Private Sub ClearCursorStatus()
         Me.lblChannel.Text = "No Cursor"

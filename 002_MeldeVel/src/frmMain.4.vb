@@ -105,6 +105,7 @@ Partial Public Class frmMain
         ChangesMade = True
         BlinkLog = True
         lblStatusLog.Text = "Recording Data"
+        tmrBlink.Enabled = True
 
         ' Every new log starts with an empty table, and the first row is added by AddTableData
         ' below.

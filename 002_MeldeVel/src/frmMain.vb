@@ -77,7 +77,7 @@ Partial Public Class frmMain
 #Region "Form level variables"
 #Region "Object variables"
     ' Array of ZENTATOR_Control.lib instances
-    Public tcc() As ZENTATOR_Control.lib.ZENTATOR_Control
+    Public tcc(11) As ZENTATOR_Control.lib.ZENTATOR_Control
     Private count As Integer
     ' Status flags used throughout the application
     Public St_Hi_Al As Boolean
