@@ -1,0 +1,19 @@
+#!/usr/bin/env bash
+# The README's test command: installs, builds, starts the stand-in services and runs all tests.
+set -e
+root=$(cd "$(dirname "$0")/.." && pwd)
+bash "$root/scripts/build.sh"
+bash "$root/scripts/services.sh"
+export MONO_IOMAP=all PATH="$root/stubs/browser:$PATH"
+runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
+status=0
+LD_PRELOAD="$root/stubs/ptyshim/ptyshim.so" xvfb-run -a mono "$runner" \
+  "$root/tests/ControlLib.Tests/bin/Debug/net48/ControlLib.Tests.dll" \
+  "$root/tests/MeldeVel.Tests/bin/Debug/net48/MeldeVel.Tests.dll" \
+  -noshadow -xml /tmp/zentator-tests.xml || status=$?
+python3 - << 'PY'
+import xml.etree.ElementTree as ET
+a = ET.parse('/tmp/zentator-tests.xml').getroot().findall('assembly')
+print(f"{sum(int(x.get('passed')) for x in a)} passed, {sum(int(x.get('failed')) + int(x.get('errors', 0)) for x in a)} failed")
+PY
+exit $status

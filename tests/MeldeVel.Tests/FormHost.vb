@@ -1,0 +1,81 @@
+Imports System.IO
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs the tests' form work on one thread with a message loop, as the program's own UI thread,
+''' and makes frmMain the way the program does (My.Forms), once for all tests.
+''' </summary>
+Public Module FormHost
+
+    Private ReadOnly Ui As Control = StartUiThread()
+
+    Private Function StartUiThread() As Control
+        Dim ready As New ManualResetEvent(False)
+        Dim host As Control = Nothing
+        Dim t As New Thread(Sub()
+                                host = New Control
+                                host.CreateControl()
+                                Dim h As IntPtr = host.Handle
+                                ready.Set()
+                                Application.Run()
+                            End Sub)
+        t.IsBackground = True
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        ready.WaitOne()
+        Return host
+    End Function
+
+    ''' <summary>
+    ''' Runs action on the UI thread and waits; an exception (a failed Assert) is thrown here.
+    ''' </summary>
+    Public Sub OnUi(ByVal action As Action)
+        Dim failure As Exception = Nothing
+        Ui.Invoke(New MethodInvoker(Sub()
+                                        Try
+                                            action()
+                                        Catch ex As Exception
+                                            failure = ex
+                                        End Try
+                                    End Sub))
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    ''' <summary>
+    ''' frmMain as the program makes it, shown so that Load and Shown have run. UI thread only.
+    ''' </summary>
+    Public Function MainForm() As frmMain
+        Dim form As frmMain = MeldeVel.My.MyProject.Forms.frmMain
+        If Not form.Visible Then
+            form.Show()
+            Application.DoEvents()
+        End If
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' Pumps messages until condition holds or timeout (ms) passes. UI thread only.
+    ''' </summary>
+    Public Function WaitFor(ByVal condition As Func(Of Boolean), ByVal timeout As Integer) As Boolean
+        Dim watch As Stopwatch = Stopwatch.StartNew
+        Do Until condition()
+            If watch.ElapsedMilliseconds > timeout Then Return False
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
+        Return True
+    End Function
+
+    Public ReadOnly Property RepoRoot As String
+        Get
+            Dim dir As String = Path.GetDirectoryName(GetType(FormHost).Assembly.Location)
+            Do Until File.Exists(Path.Combine(dir, "ZENTATOR.slnx"))
+                dir = Path.GetDirectoryName(dir)
+            Loop
+            Return dir
+        End Get
+    End Property
+
+End Module

@@ -1,0 +1,56 @@
+Imports System.IO
+
+''' <summary>
+''' Check For Updates against the stand-in feed that scripts/services.sh serves over FTP.
+''' </summary>
+Public Class UpdatesTests
+
+    Private Shared ReadOnly FeedFile As String = Path.Combine(If(Environment.GetEnvironmentVariable("ZENTATOR_FEED_DIR"), "/tmp/zentator-ftp"), "public/DASGroup/products/RSS/meldevel.xml")
+    Private Shared ReadOnly FeedStub As String = Path.Combine(FormHost.RepoRoot, "stubs/updates/meldevel.xml")
+
+    ''' <summary>
+    ''' Serves the given feed (Nothing: no feed at all), opens UpdatesForm and waits for its verdict.
+    ''' </summary>
+    Private Shared Sub Check(ByVal feed As String, ByVal verdict As Action(Of UpdatesForm))
+        If feed Is Nothing Then
+            File.Delete(FeedFile)
+        Else
+            File.WriteAllText(FeedFile, feed)
+        End If
+        Try
+            FormHost.OnUi(Sub()
+                              Using form As New UpdatesForm
+                                  form.Show()
+                                  FormHost.WaitFor(Function() form._uxStatus.Text <> "Checking for updates...", 20000)
+                                  verdict(form)
+                              End Using
+                          End Sub)
+        Finally
+            File.Copy(FeedStub, FeedFile, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReportsANewerVersionAndShowsTheDownloadButton()
+        Check(File.ReadAllText(FeedStub), Sub(form)
+                                              Assert.Equal("New version available: 1.2.0.0", form._uxStatus.Text)
+                                              Assert.True(form._uxDownloadButton.Visible)
+                                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReportsTheLatestVersionWhenTheFeedHoldsTheProgramsOwn()
+        Dim own As String = GetType(UpdatesForm).Assembly.GetName.Version.ToString
+        Check("<rss><channel><link>ftp://localhost/setup.exe</link><item><title>" & own & "</title></item></channel></rss>", _
+              Sub(form)
+                  Assert.Equal("This is the latest version.", form._uxStatus.Text)
+                  Assert.False(form._uxDownloadButton.Visible)
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReportsTheErrorWhenTheFeedCannotBeRead()
+        Check(Nothing, Sub(form) Assert.Equal("Error contacting update server.", form._uxStatus.Text))
+    End Sub
+
+End Class
