@@ -4,7 +4,8 @@ set -e
 root=$(cd "$(dirname "$0")/.." && pwd)
 bash "$root/scripts/build.sh"
 bash "$root/scripts/services.sh"
-export MONO_IOMAP=all PATH="$root/stubs/browser:$PATH"
+export MONO_IOMAP=all ZENTATOR_OPENER_DIR=${ZENTATOR_OPENER_DIR:-/tmp/zentator-opener}
+export PATH="$ZENTATOR_OPENER_DIR:$root/stubs/browser:$PATH"
 runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 status=0
 LD_PRELOAD="$root/stubs/ptyshim/ptyshim.so" xvfb-run -a mono "$runner" \

@@ -70,7 +70,7 @@ Public Module FormHost
 
     Public ReadOnly Property RepoRoot As String
         Get
-            Dim dir As String = Path.GetDirectoryName(GetType(FormHost).Assembly.Location)
+            Dim dir As String = Path.GetDirectoryName(New Uri(GetType(FormHost).Assembly.CodeBase).LocalPath)
             Do Until File.Exists(Path.Combine(dir, "ZENTATOR.slnx"))
                 dir = Path.GetDirectoryName(dir)
             Loop

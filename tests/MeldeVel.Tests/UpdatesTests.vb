@@ -41,7 +41,8 @@ Public Class UpdatesTests
     <Fact>
     Public Sub ReportsTheLatestVersionWhenTheFeedHoldsTheProgramsOwn()
         Dim own As String = GetType(UpdatesForm).Assembly.GetName.Version.ToString
-        Check("<rss><channel><link>ftp://localhost/setup.exe</link><item><title>" & own & "</title></item></channel></rss>", _
+        ' Indented like the real feed: the reader steps over the whitespace after each element
+        Check(File.ReadAllText(FeedStub).Replace("1.2.0.0", own), _
               Sub(form)
                   Assert.Equal("This is the latest version.", form._uxStatus.Text)
                   Assert.False(form._uxDownloadButton.Visible)
