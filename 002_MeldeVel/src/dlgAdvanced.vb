@@ -260,4 +260,9 @@ Public Class dlgAdvanced
 
     End Function
 
+    Private Sub tmrRsp_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrRsp.Tick
+        TimeOut = True
+        tmrRsp.Stop()
+    End Sub
+
 End Class

@@ -214,7 +214,7 @@ Partial Public Class frmMain
         End If
     End Sub
     Private Sub tmrDTO_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrDTO.Tick
-        lblStatus.Text = Now.ToString("g")
+        lblStatus.Text = Format(Now, "MM/dd HH:mm:ss")
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If dlgConfigureChart.ShowDialog = Windows.Forms.DialogResult.OK Then

@@ -1,0 +1,229 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' USB sensors as frmMain finds, reads and sets them up, with two sensor stand-ins (stubs/Sensor:
+''' a thermocouple and a humidity probe) plugged in. The stand-ins need root (they link
+''' /dev/ttyUSB-SERIAL), and the runner needs LD_PRELOAD=stubs/ptyshim/ptyshim.so.
+''' </summary>
+Public Class DeviceTests
+    Implements IClassFixture(Of DeviceTests.Sensors)
+
+    Private Const TC As String = "TC7001"
+    Private Const RH As String = "RH7002"
+    Private ReadOnly plugged As Sensors
+
+    ''' <summary>
+    ''' The running stand-ins by serial. Closing a stand-in's input unplugs it.
+    ''' </summary>
+    Public Class Sensors
+        Implements IDisposable
+        Public ReadOnly Running As New Dictionary(Of String, Process)
+
+        Public Sub New()
+            PlugIn("UTCUSB1", TC)
+            PlugIn("RHUSB1", RH)
+        End Sub
+
+        Public Sub PlugIn(ByVal model As String, ByVal serial As String)
+            Dim exe As String = Path.Combine(FormHost.RepoRoot, "stubs/Sensor/bin/Debug/net48/Sensor.exe")
+            Dim p As Process = Process.Start(New ProcessStartInfo("mono", exe & " " & model & " " & serial) With {
+                .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True})
+            Assert.NotNull(p.StandardOutput.ReadLine()) ' its port, once registered
+            Running(serial) = p
+        End Sub
+
+        Public Sub Unplug(ByVal serial As String)
+            Running(serial).StandardInput.Close()
+            Running(serial).WaitForExit(5000)
+            Running.Remove(serial)
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            For Each serial As String In New List(Of String)(Running.Keys)
+                Unplug(serial)
+            Next
+        End Sub
+    End Class
+
+    Public Sub New(ByVal sensors As Sensors)
+        plugged = sensors
+    End Sub
+
+    ' frmMain, shown, once both sensors are on their channels. UI thread only.
+    Private Shared Function Form() As frmMain
+        Dim f As frmMain = FormHost.MainForm()
+        Assert.True(FormHost.WaitFor(Function() Channel(f, TC) >= 0 AndAlso Channel(f, RH) >= 0, 15000), "sensors not detected")
+        Return f
+    End Function
+
+    ' The active channel that shows the sensor, or -1.
+    Private Shared Function Channel(ByVal f As frmMain, ByVal serial As String) As Integer
+        Return Array.FindIndex(f.tcc, Function(c) c.Serial = serial AndAlso c.Active)
+    End Function
+
+    Private Shared Function Port(ByVal serial As String) As SerialPortData
+        For Each spd As SerialPortData In USBSerialPorts
+            If spd.Serial = serial Then Return spd
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function [Call](ByVal f As frmMain, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return GetType(frmMain).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, args)
+    End Function
+
+    ' Asks the sensor for a reading and hands its reply to sp_DataReceived, as the port would.
+    Private Shared Sub Poll(ByVal f As frmMain, ByVal serial As String)
+        Dim sp As IO.Ports.SerialPort = Port(serial).SP
+        sp.DiscardInBuffer()
+        sp.Write("PA" & vbCr)
+        Thread.Sleep(150)
+        [Call](f, "sp_DataReceived", sp, Nothing)
+    End Sub
+
+    ' No offsets, no alarms, °F.
+    Private Shared Sub Reset(ByVal f As frmMain, ByVal t As Integer)
+        TD(t).Offset.ProcValue = 0
+        TD(t).Offset.AmbValue = 0
+        TD(t).Alarm.Hi.Enable = False
+        TD(t).Alarm.Lo.Enable = False
+        f.tcc(t).ProcUnits = "°F"
+        f.tcc(t).AmbUnits = "°F"
+    End Sub
+
+    <Fact>
+    Public Sub DetectionPutsEachSensorOnItsChannelWithItsModelAndSerial()
+        FormHost.OnUi(Sub()
+                          Dim f As frmMain = Form()
+                          Dim t As Integer = Channel(f, TC), h As Integer = Channel(f, RH)
+                          Assert.Equal("UTC-USB", f.tcc(t).UnitID)
+                          Assert.Equal(TC, TD(t).Serial)
+                          Assert.Equal("UTCUSB1", Port(TC).UnitID)
+                          Assert.Equal("RH-USB", f.tcc(h).UnitID)
+                          Assert.Equal(RH, TD(h).Serial)
+                          Assert.Equal("%RH", f.tcc(h).ProcUnits)
+                          Assert.True(f.tcc(h).ShowDewpoint)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnUnpluggedSensorLeavesItsChannelAndComesBackToIt()
+        Dim h As Integer
+        FormHost.OnUi(Sub()
+                          Dim f As frmMain = Form()
+                          h = Channel(f, RH)
+                          f.tcc(h).ProcUnits = "°F" ' a channel set up for a thermocouple
+                      End Sub)
+        plugged.Unplug(RH)
+        FormHost.OnUi(Sub()
+                          Dim f As frmMain = FormHost.MainForm()
+                          Assert.True(FormHost.WaitFor(Function() Not f.tcc(h).Active AndAlso Port(RH) Is Nothing, 10000))
+                      End Sub)
+        plugged.PlugIn("RHUSB1", RH)
+        FormHost.OnUi(Sub()
+                          Dim f As frmMain = Form()
+                          Assert.Equal(h, Channel(f, RH))
+                          Assert.Equal("%RH", f.tcc(h).ProcUnits)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AReplyShowsInTheChannelsUnitsWithOffsetsAndAlarms()
+        FormHost.OnUi(Sub()
+                          Dim f As frmMain = Form()
+                          Dim t As Integer = Channel(f, TC), h As Integer = Channel(f, RH)
+                          Try
+                              Reset(f, t)
+                              f.tcc(t).AmbUnits = "°F"
+                              Poll(f, TC)
+                              Dim procF As Decimal = f.tcc(t).ProcessValue, ambF As Decimal = f.tcc(t).AmbValue
+                              Assert.InRange(procF, 40D, 105D)
+                              Assert.InRange(ambF, 70D, 80D)
+
+                              f.tcc(t).ProcUnits = "°C"
+                              f.tcc(t).AmbUnits = "°C"
+                              TD(t).Offset.ProcValue = 10
+                              TD(t).Offset.AmbValue = -1
+                              Poll(f, TC)
+                              Dim procC As Decimal = f.tcc(t).ProcessValue
+                              Assert.InRange(procC, (procF - 32) / 1.8D + 9, (procF - 32) / 1.8D + 11)
+                              Assert.InRange(f.tcc(t).AmbValue, (ambF - 32) / 1.8D - 1.5D, (ambF - 32) / 1.8D - 0.5D)
+                              Assert.False(f.tcc(t).BlinkProc)
+                              Assert.False(f.tcc(t).BlinkAmb)
+
+                              TD(t).Alarm.Hi.Enable = True
+                              TD(t).Alarm.Hi.Value = procC - 20
+                              Poll(f, TC)
+                              Assert.True(f.tcc(t).BlinkProc)
+                              TD(t).Alarm.Hi.Enable = False
+                              TD(t).Alarm.Lo.Enable = True
+                              TD(t).Alarm.Lo.Value = procC + 20
+                              Poll(f, TC)
+                              Assert.True(f.tcc(t).BlinkProc)
+
+                              ' Ambient: 0 to 50 °C, in the channel's ambient units
+                              Assert.True(CBool([Call](f, "GetABlinkState", 60D, t)))
+                              Assert.True(CBool([Call](f, "GetABlinkState", -5D, t)))
+                              f.tcc(t).AmbUnits = "°F"
+                              Assert.False(CBool([Call](f, "GetABlinkState", 60D, t)))
+
+                              Poll(f, RH)
+                              Assert.InRange(f.tcc(h).ProcessValue, 30D, 60D)
+                          Finally
+                              Reset(f, t)
+                          End Try
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AdvancedSettingsReachTheSensor()
+        FormHost.OnUi(Sub()
+                          Dim f As frmMain = Form()
+                          Dim spd As SerialPortData = Port(TC)
+                          EditChannel = Channel(f, TC)
+                          MeldeVel.My.MyProject.Forms.dlgConfigure.cboSerial.Items.Add(TC)
+                          MeldeVel.My.MyProject.Forms.dlgConfigure.cboSerial.SelectedItem = TC
+                          f.tmrXmit.Stop()
+                          spd.SP.DiscardInBuffer()
+                          Dim dlg As dlgAdvanced = MeldeVel.My.MyProject.Forms.dlgAdvanced
+                          dlg.Show()
+                          dlg.cboTCType.SelectedItem = "J"
+                          dlg.updnIIRFilter.Value = 12
+                          dlg.updnMAFilter.Value = 6
+                          dlg.OK_Button.PerformClick()
+
+                          f.tmrXmit.Stop()
+                          Thread.Sleep(100)
+                          spd.SP.DiscardInBuffer()
+                          Assert.Equal("J", [Call](f, "get_unit_param", spd, "TCTYPE"))
+                          Assert.Equal("12", [Call](f, "get_unit_param", spd, "IFILTER"))
+                          Assert.Equal("6", [Call](f, "get_unit_param", spd, "MFILTER"))
+                          Assert.Equal("J", spd.UnitSensor)
+                          f.tmrXmit.Start()
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ASensorThatDoesNotAnswerIsNotFound()
+        Const silent As String = "TC7003"
+        FormHost.OnUi(Sub() Form())
+        plugged.PlugIn("USBTCK1", silent)
+        Dim pid As Integer = plugged.Running(silent).Id
+        Process.Start("kill", "-STOP " & pid).WaitForExit() ' before the watcher reports it
+        Try
+            ' The rescan's FindDevice gives up on it (Mono: ReadExisting times out, see GetUSBSerialPorts)
+            FormHost.OnUi(Sub()
+                              Dim f As frmMain = FormHost.MainForm()
+                              Assert.False(FormHost.WaitFor(Function() Port(silent) IsNot Nothing, 10000))
+                              Assert.Equal(-1, Channel(f, silent))
+                              Assert.True(f.SpEventsOk)
+                          End Sub)
+        Finally
+            Process.Start("kill", "-CONT " & pid).WaitForExit()
+            plugged.Unplug(silent)
+        End Try
+    End Sub
+
+End Class
