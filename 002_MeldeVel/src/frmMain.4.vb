@@ -113,6 +113,7 @@ Partial Public Class frmMain
 
         'Erase all the series in the DeltaV chart and repopulate based on controllers enabled
         ncChart.Series.Clear()
+        LineIndex = -1
 
         'The ChartDS index is the index of the controller, the ncLine is an index in itself
         'The index of ncLine will remain the same independent of ChartDS index

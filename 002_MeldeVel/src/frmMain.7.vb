@@ -318,11 +318,14 @@ Partial Public Class frmMain
 
 #Region "Print"
     ''' <summary>
-    ''' An image of the monitor tab as it shows now.
+    ''' An image of the monitor tab as the screen shows it, so the form must be showing.
     ''' </summary>
     Public Function GetFormImage() As Bitmap
-        Dim b As New Bitmap(Math.Max(1, TabPage1.Width), Math.Max(1, TabPage1.Height))
-        TabPage1.DrawToBitmap(b, New Rectangle(Point.Empty, b.Size))
+        Dim r As Rectangle = TabPage1.RectangleToScreen(TabPage1.ClientRectangle)
+        Dim b As New Bitmap(Math.Max(1, r.Width), Math.Max(1, r.Height))
+        Using g As Graphics = Graphics.FromImage(b)
+            g.CopyFromScreen(r.Location, Point.Empty, b.Size)
+        End Using
         Return b
     End Function
 
@@ -353,7 +356,8 @@ Partial Public Class frmMain
     ''' it takes.
     ''' </summary>
     Private Sub PrintDoc_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles PrintDoc.PrintPage
-        Dim r As Rectangle = e.MarginBounds
+        ' Within what the page can show: Mono's preview keeps a landscape page upright
+        Dim r As Rectangle = Rectangle.Intersect(e.MarginBounds, Rectangle.Truncate(e.Graphics.VisibleClipBounds))
 
         Select Case TabControl1.SelectedIndex
             Case 0

@@ -70,17 +70,13 @@ Public Class DeviceTests
         Return Nothing
     End Function
 
-    Private Shared Function [Call](ByVal f As frmMain, ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Return GetType(frmMain).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, args)
-    End Function
-
     ' Asks the sensor for a reading and hands its reply to sp_DataReceived, as the port would.
     Private Shared Sub Poll(ByVal f As frmMain, ByVal serial As String)
         Dim sp As IO.Ports.SerialPort = Port(serial).SP
         sp.DiscardInBuffer()
         sp.Write("PA" & vbCr)
         Thread.Sleep(150)
-        [Call](f, "sp_DataReceived", sp, Nothing)
+        CallPrivate(f, "sp_DataReceived", sp, Nothing)
     End Sub
 
     ' No offsets, no alarms, °F.
@@ -164,10 +160,10 @@ Public Class DeviceTests
                               Assert.True(f.tcc(t).BlinkProc)
 
                               ' Ambient: 0 to 50 °C, in the channel's ambient units
-                              Assert.True(CBool([Call](f, "GetABlinkState", 60D, t)))
-                              Assert.True(CBool([Call](f, "GetABlinkState", -5D, t)))
+                              Assert.True(CBool(CallPrivate(f, "GetABlinkState", 60D, t)))
+                              Assert.True(CBool(CallPrivate(f, "GetABlinkState", -5D, t)))
                               f.tcc(t).AmbUnits = "°F"
-                              Assert.False(CBool([Call](f, "GetABlinkState", 60D, t)))
+                              Assert.False(CBool(CallPrivate(f, "GetABlinkState", 60D, t)))
 
                               Poll(f, RH)
                               Assert.InRange(f.tcc(h).ProcessValue, 30D, 60D)
@@ -197,9 +193,9 @@ Public Class DeviceTests
                           f.tmrXmit.Stop()
                           Thread.Sleep(100)
                           spd.SP.DiscardInBuffer()
-                          Assert.Equal("J", [Call](f, "get_unit_param", spd, "TCTYPE"))
-                          Assert.Equal("12", [Call](f, "get_unit_param", spd, "IFILTER"))
-                          Assert.Equal("6", [Call](f, "get_unit_param", spd, "MFILTER"))
+                          Assert.Equal("J", CallPrivate(f, "get_unit_param", spd, "TCTYPE"))
+                          Assert.Equal("12", CallPrivate(f, "get_unit_param", spd, "IFILTER"))
+                          Assert.Equal("6", CallPrivate(f, "get_unit_param", spd, "MFILTER"))
                           Assert.Equal("J", spd.UnitSensor)
                           f.tmrXmit.Start()
                       End Sub)

@@ -68,6 +68,13 @@ Public Module FormHost
         Return True
     End Function
 
+    ''' <summary>
+    ''' Calls a private method of the program's, as its own event or caller would.
+    ''' </summary>
+    Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return target.GetType.GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, args)
+    End Function
+
     Public ReadOnly Property RepoRoot As String
         Get
             Dim dir As String = Path.GetDirectoryName(New Uri(GetType(FormHost).Assembly.CodeBase).LocalPath)
