@@ -11,7 +11,7 @@ status=0
 LD_PRELOAD="$root/stubs/ptyshim/ptyshim.so" xvfb-run -a mono "$runner" \
   "$root/tests/ControlLib.Tests/bin/Debug/net48/ControlLib.Tests.dll" \
   "$root/tests/MeldeVel.Tests/bin/Debug/net48/MeldeVel.Tests.dll" \
-  -noshadow -xml /tmp/zentator-tests.xml || status=$?
+  -noshadow -noappdomain -xml /tmp/zentator-tests.xml || status=$?
 python3 - << 'PY'
 import xml.etree.ElementTree as ET
 a = ET.parse('/tmp/zentator-tests.xml').getroot().findall('assembly')
