@@ -15,6 +15,9 @@ Public Class dlgAdvanced
         frmMain.SpEventsOk = False
         Thread.Sleep(500)
         Application.DoEvents()
+        ' Poll replies left unread while SpEventsOk is False would be taken for the answers below,
+        ' so they are dropped as FindDevice drops them.
+        spd.SP.DiscardInBuffer()
 
         ' i counts the settings to send, and r / i gives the bar percent: with three enabled, the
         ' second sets CInt(66.67) = 67. Each division sits behind a flag that also raised i, so i

@@ -356,8 +356,8 @@ Partial Public Class frmMain
     ''' it takes.
     ''' </summary>
     Private Sub PrintDoc_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles PrintDoc.PrintPage
-        ' Within what the page can show: Mono's preview keeps a landscape page upright
-        Dim r As Rectangle = Rectangle.Intersect(e.MarginBounds, Rectangle.Truncate(e.Graphics.VisibleClipBounds))
+        ' Within what the page can show: Mono keeps a landscape page upright
+        Dim r As Rectangle = Rectangle.Intersect(e.MarginBounds, e.PageBounds)
 
         Select Case TabControl1.SelectedIndex
             Case 0

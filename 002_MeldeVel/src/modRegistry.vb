@@ -158,7 +158,8 @@ Module modRegistry
         For i As Integer = 0 To 11
             TD(i) = New TcData
             TD(i).Serial = ""
-            TD(i).Description = "Untitled..."
+            ' Distinct names: Mono's CheckedListBox (dlgStartLog) checks equal items together
+            TD(i).Description = "Channel " & (i + 1).ToString
             TD(i).ProcUnits = "°F"
             TD(i).AmbUnits = "°F"
             TD(i).Alarm.Units = "°F"

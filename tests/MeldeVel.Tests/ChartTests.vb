@@ -194,7 +194,7 @@ Public Class ChartTests
     End Sub
 
     <Fact>
-    Public Sub PrintPreviewMakesAPageForEachTab()
+    Public Sub PrintPreviewAndPrinterMakeAPageForEachTab()
         OnForm(Sub(f)
                    ChooseChannels(f, 10, 1)
                    f.StartDataLog()
@@ -207,6 +207,9 @@ Public Class ChartTests
                        f.PrintDoc.PrintController = preview
                        f.PrintDoc.Print()
                        Assert.NotEmpty(preview.GetPreviewPageInfo())
+                       ' and on the printer (cups-pdf)
+                       f.PrintDoc.PrintController = New StandardPrintController
+                       f.PrintDoc.Print()
                    Next
                End Sub)
     End Sub
