@@ -108,7 +108,9 @@ Public Class ExportGraph
     End Property
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        ' Disposing rather than hiding means this instance cannot be shown again.
+        ' Disposing rather than hiding means this instance cannot be shown again. Closing first ends
+        ' the modal loop the usual way: Mono leaves the owner disabled after a bare Dispose.
+        Me.Close()
         Me.Dispose()
     End Sub
 

@@ -190,6 +190,21 @@ Public Class ChartTests
                        Next
                    Next
                    Assert.True(red, "the red line of channel 1 is in the picture")
+
+                   ' As the menu shows it: its Close button gives the main window back
+                   Dim closer As New Windows.Forms.Timer With {.Interval = 300}
+                   AddHandler closer.Tick, Sub()
+                                               closer.Stop()
+                                               For Each open As Form In Application.OpenForms
+                                                   If TypeOf open Is SollaTra.lib.ExportGraph Then
+                                                       CallPrivate(open, "btnClose_Click", Nothing, EventArgs.Empty)
+                                                       Exit For
+                                                   End If
+                                               Next
+                                           End Sub
+                   closer.Start()
+                   f.mtsExportChart.PerformClick()
+                   Assert.True(f.Enabled)
                End Sub)
     End Sub
 
