@@ -90,6 +90,38 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
+    Public Sub ConfigureAxesAppliesAndKeepsTheNewLimits()
+        FormHost.OnUi(Sub()
+                          Dim f As frmMain = FormHost.MainForm()
+                          Dim saved As AxisData = LeftAxis
+                          Dim dialog As dlgConfigureChart = MeldeVel.My.MyProject.Forms.dlgConfigureChart
+                          Dim enter As EventHandler = Sub(s, e)
+                                                          dialog.txtLeftAxisMin.Text = "-20"
+                                                          dialog.txtLeftAxisMax.Text = "150"
+                                                          dialog.txtLeftAxisTitle.Text = "Kiln"
+                                                          dialog.OK_Button.PerformClick()
+                                                      End Sub
+                          AddHandler dialog.Shown, enter
+                          Try
+                              f.TabControl1.SelectedIndex = 1
+                              f.Button1.PerformClick()
+                              Dim axis = f.ncChart.Axis(Nevron.Chart.StandardAxis.PrimaryY)
+                              Assert.Equal(-20.0, axis.Min)
+                              Assert.Equal(150.0, axis.Max)
+                              Assert.Equal("Kiln", axis.Title)
+                              LeftAxis = New AxisData
+                              GetSettings()
+                              Assert.Equal(150, LeftAxis.Max)
+                          Finally
+                              RemoveHandler dialog.Shown, enter
+                              f.TabControl1.SelectedIndex = 0
+                              LeftAxis = saved
+                              PutSettings()
+                          End Try
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub HideOneHideInactiveAndShowAll()
         FormHost.OnUi(Sub()
                           Dim f As frmMain = FormHost.MainForm()
