@@ -9,7 +9,7 @@ export PATH="$ZENTATOR_OPENER_DIR:$root/stubs/browser:$PATH"
 runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 status=0
 # A home of their own keeps the tests' settings (Mono's registry, user settings) apart
-HOME=$(mktemp -d) LD_PRELOAD="$root/stubs/ptyshim/ptyshim.so" xvfb-run -a mono "$runner" \
+HOME=$(mktemp -d) LD_PRELOAD="$root/stubs/ptyshim/ptyshim.so" timeout 1200 xvfb-run -a mono "$runner" \
   "$root/tests/ControlLib.Tests/bin/Debug/net48/ControlLib.Tests.dll" \
   "$root/tests/MeldeVel.Tests/bin/Debug/net48/MeldeVel.Tests.dll" \
   -noshadow -noappdomain -xml /tmp/zentator-tests.xml || status=$?

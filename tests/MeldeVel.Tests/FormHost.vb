@@ -25,8 +25,25 @@ Public Module FormHost
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
         ready.WaitOne()
+        ' The thread ends before the runtime stops it: stopped inside a message, it would hand the
+        ' abort to the program's handler for unhandled exceptions and wait on its error dialog.
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub(s, e)
+                                                            host.Invoke(New MethodInvoker(AddressOf EndUiThread))
+                                                            t.Join(5000)
+                                                        End Sub
         Return host
     End Function
+
+    ' frmMain once MainForm has shown it
+    Private Shown As frmMain
+
+    ''' <summary>
+    ''' Disposes frmMain without closing it (no save prompt, no settings written), then ends the loop.
+    ''' </summary>
+    Private Sub EndUiThread()
+        If Shown IsNot Nothing Then Shown.Dispose()
+        Application.ExitThread()
+    End Sub
 
     ''' <summary>
     ''' Runs action on the UI thread and waits; an exception (a failed Assert) is thrown here.
@@ -52,6 +69,7 @@ Public Module FormHost
             form.Show()
             Application.DoEvents()
         End If
+        Shown = form
         Return form
     End Function
 
