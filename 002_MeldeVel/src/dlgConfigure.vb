@@ -41,8 +41,8 @@ Public Class dlgConfigure
         lblAlarmUnits.Text = procUnits
 
         ' Offsets are added to the readings in the channel's process and ambient units
-        updnOffsetProc.Value = Math.Min(Math.Max(TD(EditChannel).Offset.ProcValue, updnOffsetProc.Minimum), updnOffsetProc.Maximum)
-        updnOffsetAmb.Value = Math.Min(Math.Max(TD(EditChannel).Offset.AmbValue, updnOffsetAmb.Minimum), updnOffsetAmb.Maximum)
+        updnOffsetProc.Value = Fit(TD(EditChannel).Offset.ProcValue, updnOffsetProc)
+        updnOffsetAmb.Value = Fit(TD(EditChannel).Offset.AmbValue, updnOffsetAmb)
         lblOffsetUnits.Text = procUnits & " / " & ambUnits
     End Sub
 
@@ -51,7 +51,14 @@ Public Class dlgConfigure
     ''' </summary>
     Private Function ToChannelUnits(ByVal value As Decimal, ByVal fromUnits As String, ByVal toUnits As String, ByVal box As NumericUpDown) As Decimal
         Dim converted As Decimal = CDec(Units.LookupByDisplayName(fromUnits).ConvertTo(value, Units.LookupByDisplayName(toUnits)))
-        Return Math.Min(Math.Max(Math.Round(converted, box.DecimalPlaces), box.Minimum), box.Maximum)
+        Return Fit(Math.Round(converted, box.DecimalPlaces), box)
+    End Function
+
+    ''' <summary>
+    ''' The value kept within the box's range.
+    ''' </summary>
+    Private Shared Function Fit(ByVal value As Decimal, ByVal box As NumericUpDown) As Decimal
+        Return Math.Min(Math.Max(value, box.Minimum), box.Maximum)
     End Function
 
     Private Sub cboSerial_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSerial.SelectedIndexChanged
