@@ -40,9 +40,9 @@ Public Class dlgConfigure
         updnAlarmLo.Value = ToChannelUnits(TD(EditChannel).Alarm.Lo.Value, TD(EditChannel).Alarm.Units, procUnits, updnAlarmLo)
         lblAlarmUnits.Text = procUnits
 
-        ' Offsets are added to the readings in the channel's process and ambient units
-        updnOffsetProc.Value = Fit(TD(EditChannel).Offset.ProcValue, updnOffsetProc)
-        updnOffsetAmb.Value = Fit(TD(EditChannel).Offset.AmbValue, updnOffsetAmb)
+        ' Offsets are kept in Offset.Units and shown in the channel's process and ambient units
+        updnOffsetProc.Value = Fit(OffsetIn(TD(EditChannel).Offset.ProcValue, TD(EditChannel).Offset.Units, procUnits), updnOffsetProc)
+        updnOffsetAmb.Value = Fit(OffsetIn(TD(EditChannel).Offset.AmbValue, TD(EditChannel).Offset.Units, ambUnits), updnOffsetAmb)
         lblOffsetUnits.Text = procUnits & " / " & ambUnits
     End Sub
 
@@ -87,7 +87,7 @@ Public Class dlgConfigure
         TD(EditChannel).Alarm.Lo.Value = updnAlarmLo.Value
         TD(EditChannel).Alarm.Units = frmMain.tcc(EditChannel).ProcUnits
         TD(EditChannel).Offset.ProcValue = updnOffsetProc.Value
-        TD(EditChannel).Offset.AmbValue = updnOffsetAmb.Value
+        TD(EditChannel).Offset.AmbValue = OffsetIn(updnOffsetAmb.Value, frmMain.tcc(EditChannel).AmbUnits, frmMain.tcc(EditChannel).ProcUnits)
         TD(EditChannel).Offset.Units = frmMain.tcc(EditChannel).ProcUnits
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()

@@ -225,7 +225,10 @@ Partial Public Class frmMain
         End If
     End Sub
     Private Sub CheckForUpdatesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckForUpdatesToolStripMenuItem.Click
-        UpdatesForm.ShowDialog()
+        ' A new form each time: its Load joins the download button and starts the check
+        Using form As New UpdatesForm
+            form.ShowDialog()
+        End Using
     End Sub
     Private Sub ClearCursorStatus()
         Me.lblChannel.Text = "No Cursor"

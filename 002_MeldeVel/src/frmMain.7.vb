@@ -337,8 +337,11 @@ Partial Public Class frmMain
     End Sub
 
     Public Sub PrintPreview()
+        ' Mono leaves the preview's controller on the document, which would take every later Print
+        Dim controller As PrintController = PrintDoc.PrintController
         dlgPrintPreview.Document = PrintDoc
         dlgPrintPreview.ShowDialog(Me)
+        PrintDoc.PrintController = controller
     End Sub
 
     Public Sub PrintToPrinter()

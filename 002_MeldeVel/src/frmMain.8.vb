@@ -175,7 +175,8 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Shows a device's reply to "PA" or "F" on its channel: the process reading, and the ambient
     ''' one (°F) after it, converted from the device's units to the channel's, plus the channel's
-    ''' calibration offsets (kept in the channel's units, as dlgConfigure sets them).
+    ''' calibration offsets (kept in Offset.Units, as dlgConfigure sets them), rounded to the
+    ''' device's decimals. Alarms are compared in Alarm.Units.
     ''' </summary>
     Private Sub get_serial_data(ByVal portName As String)
         If Not USBSerialPorts.Contains(portName) Then Exit Sub
@@ -194,18 +195,20 @@ Partial Public Class frmMain
         If values.Count = 0 Then Exit Sub
 
         v = CDec(BaseUnits(spd).ConvertTo(values(0), Units.LookupByDisplayName(tcc(i).ProcUnits)))
-        tcc(i).ProcessValue = Math.Round(v + TD(i).Offset.ProcValue, dp)
-        tcc(i).BlinkProc = GetBlinkState(tcc(i).ProcessValue, TD(i))
+        tcc(i).DPlaces = dp
+        tcc(i).ProcessValue = Math.Round(v + OffsetIn(TD(i).Offset.ProcValue, TD(i).Offset.Units, tcc(i).ProcUnits), dp)
+        v = CDec(Units.LookupByDisplayName(tcc(i).ProcUnits).ConvertTo(tcc(i).ProcessValue, Units.LookupByDisplayName(TD(i).Alarm.Units)))
+        tcc(i).BlinkProc = GetBlinkState(v, TD(i))
         If values.Count > 1 Then
             v = CDec(Units.Fahrenheit.ConvertTo(values(1), Units.LookupByDisplayName(tcc(i).AmbUnits)))
-            tcc(i).AmbValue = Math.Round(v + TD(i).Offset.AmbValue, dp)
+            tcc(i).AmbValue = Math.Round(v + OffsetIn(TD(i).Offset.AmbValue, TD(i).Offset.Units, tcc(i).AmbUnits), dp)
             tcc(i).BlinkAmb = GetABlinkState(tcc(i).AmbValue, i)
         End If
         tcc(i).Active = True
     End Sub
 
     ''' <summary>
-    ''' True when the reading is at or beyond an enabled alarm limit of the channel.
+    ''' True when the reading, in the alarm's units, is at or beyond an enabled alarm limit.
     ''' </summary>
     Private Function GetBlinkState(ByVal value As Decimal, ByVal data As TcData) As Boolean
         Return (data.Alarm.Hi.Enable AndAlso value >= data.Alarm.Hi.Value) OrElse _

@@ -214,4 +214,14 @@ Module modRegistry
         xml.WriteEndElement()
     End Sub
 
+    ''' <summary>
+    ''' A calibration offset, a difference, given in fromUnits, in toUnits: 9 °F is 5 °C. Units
+    ''' that do not convert to each other keep it as it is.
+    ''' </summary>
+    Public Function OffsetIn(ByVal offset As Decimal, ByVal fromUnits As String, ByVal toUnits As String) As Decimal
+        Dim f As ZENTATOR_Control.lib.Units = ZENTATOR_Control.lib.Units.LookupByDisplayName(fromUnits)
+        Dim t As ZENTATOR_Control.lib.Units = ZENTATOR_Control.lib.Units.LookupByDisplayName(toUnits)
+        Return CDec(f.ConvertTo(offset, t) - f.ConvertTo(0, t))
+    End Function
+
 End Module
