@@ -1,6 +1,7 @@
 #!/usr/bin/env bash
 # The README's start command: builds, starts the stand-ins (update server, printer, a
-# thermocouple and a humidity sensor) and the program; the sensors unplug when it ends.
+# thermocouple and a humidity sensor) and the program, through the launcher that raises
+# SerialPort.DataReceived as Windows does; the sensors unplug when it ends.
 set -e
 root=$(cd "$(dirname "$0")/.." && pwd)
 bash "$root/scripts/build.sh"
@@ -15,4 +16,4 @@ sleep 2
 cd "$root/002_MeldeVel/src/bin/Debug/net48"
 run="mono"
 [ -n "$DISPLAY" ] || run="xvfb-run -a mono"
-LD_PRELOAD="$root/stubs/ptyshim/ptyshim.so" $run MeldeVel.exe
+LD_PRELOAD="$root/stubs/ptyshim/ptyshim.so" $run "$root/stubs/Launcher/bin/Debug/net48/Launcher.exe" MeldeVel.exe
