@@ -35,7 +35,6 @@ Partial Class ZENTATOR_Control
         Me.cmsProcUnits = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.cmsAmbUnits = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.tmrBlink = New System.Windows.Forms.Timer(Me.components)
-        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.pnlDisplay.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -83,7 +82,6 @@ Partial Class ZENTATOR_Control
         '
         Me.lblProcUnits.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.lblProcUnits.ContextMenuStrip = Me.cmsProcUnits
-        Me.lblProcUnits.Cursor = System.Windows.Forms.Cursors.Hand
         Me.lblProcUnits.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblProcUnits.ForeColor = System.Drawing.Color.White
         Me.lblProcUnits.Location = New System.Drawing.Point(128, 2)
@@ -91,7 +89,6 @@ Partial Class ZENTATOR_Control
         Me.lblProcUnits.Padding = New System.Windows.Forms.Padding(3, 0, 0, 0)
         Me.lblProcUnits.Size = New System.Drawing.Size(56, 48)
         Me.lblProcUnits.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.ToolTip1.SetToolTip(Me.lblProcUnits, "Click to change the process units")
         '
         'lblAmbient
         '
@@ -108,7 +105,6 @@ Partial Class ZENTATOR_Control
         '
         Me.lblAmbUnits.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.lblAmbUnits.ContextMenuStrip = Me.cmsAmbUnits
-        Me.lblAmbUnits.Cursor = System.Windows.Forms.Cursors.Hand
         Me.lblAmbUnits.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblAmbUnits.ForeColor = System.Drawing.Color.White
         Me.lblAmbUnits.Location = New System.Drawing.Point(128, 54)
@@ -116,7 +112,6 @@ Partial Class ZENTATOR_Control
         Me.lblAmbUnits.Padding = New System.Windows.Forms.Padding(3, 0, 0, 0)
         Me.lblAmbUnits.Size = New System.Drawing.Size(56, 20)
         Me.lblAmbUnits.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.ToolTip1.SetToolTip(Me.lblAmbUnits, "Click to change the ambient units")
         '
         'lblDewpoint
         '
@@ -225,6 +220,5 @@ Partial Class ZENTATOR_Control
     Friend WithEvents cmsProcUnits As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents cmsAmbUnits As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents tmrBlink As System.Windows.Forms.Timer
-    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
 
 End Class

@@ -33,9 +33,6 @@ Public Class ZENTATOR_Control
     Private _BlinkOn As Boolean = True
     Private _ColorCode As Integer
 
-    ' The designer's font of the big value; FitProcessFont shrinks from it.
-    Private ProcessFont As Font
-
     ' Lit digits, the colour of an alarm, and dimmed digits of a channel without a device.
     Private Shared ReadOnly LitColor As Color = Color.Lime
     Private Shared ReadOnly AlarmColor As Color = Color.Red
@@ -71,7 +68,6 @@ Public Class ZENTATOR_Control
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
 
-        ProcessFont = lblProcess.Font
         Reset()
     End Sub
 
@@ -82,7 +78,7 @@ Public Class ZENTATOR_Control
             Return _Serial
         End Get
         Set(ByVal value As String)
-            _Serial = If(value, "")
+            _Serial = value
             RefreshDisplay()
         End Set
     End Property
@@ -92,7 +88,7 @@ Public Class ZENTATOR_Control
             Return _Description
         End Get
         Set(ByVal value As String)
-            _Description = If(value, "")
+            _Description = value
             RefreshDisplay()
         End Set
     End Property
@@ -103,7 +99,7 @@ Public Class ZENTATOR_Control
             Return _UnitID
         End Get
         Set(ByVal value As String)
-            _UnitID = If(value, "")
+            _UnitID = value
             RefreshDisplay()
         End Set
     End Property
@@ -114,7 +110,7 @@ Public Class ZENTATOR_Control
             Return _UnitSensor
         End Get
         Set(ByVal value As String)
-            _UnitSensor = If(value, "").Trim.ToUpper
+            _UnitSensor = value
             RefreshDisplay()
         End Set
     End Property
@@ -148,7 +144,7 @@ Public Class ZENTATOR_Control
             Return _ProcUnits
         End Get
         Set(ByVal value As String)
-            _ProcUnits = If(value, "")
+            _ProcUnits = value
             BuildUnitsMenu(cmsProcUnits, _ProcUnits)
             RefreshDisplay()
         End Set
@@ -159,7 +155,7 @@ Public Class ZENTATOR_Control
             Return _AmbUnits
         End Get
         Set(ByVal value As String)
-            _AmbUnits = If(value, "")
+            _AmbUnits = value
             BuildUnitsMenu(cmsAmbUnits, _AmbUnits)
             RefreshDisplay()
         End Set
@@ -195,7 +191,7 @@ Public Class ZENTATOR_Control
         End Set
     End Property
 
-    ' Rule: DPlaces is the device's count of decimals (1 until set, never below 0), but 0 while
+    ' Rule: DPlaces is the device's count of decimals (1 until set), but 0 while
     ' ShowDecimalPoint is False, so the readout and the logged column show the same digits.
     Public Property DPlaces() As Integer
         Get
@@ -203,7 +199,7 @@ Public Class ZENTATOR_Control
             Return _DPlaces
         End Get
         Set(ByVal value As Integer)
-            _DPlaces = Math.Max(0, value)
+            _DPlaces = value
             RefreshDisplay()
         End Set
     End Property
@@ -313,7 +309,6 @@ Public Class ZENTATOR_Control
             lblProcess.Text = "----"
         End If
         lblProcUnits.Text = _ProcUnits
-        FitProcessFont()
 
         ' Ambient and dew point always show one decimal, as the data log writes the ambient.
         lblAmbient.Visible = _ShowAmbient
@@ -340,29 +335,8 @@ Public Class ZENTATOR_Control
         Else
             lblTCColor.Text = ""
         End If
-        ' Dark text on light colours, white on dark ones.
-        If tcColor.IsEmpty OrElse (tcColor.R * 0.299 + tcColor.G * 0.587 + tcColor.B * 0.114) > 140 Then
-            lblTCColor.ForeColor = Color.Black
-        Else
-            lblTCColor.ForeColor = Color.White
-        End If
 
         UpdateColors()
-    End Sub
-
-    ' A reading too long for the design font ("-1234.56") gets a smaller one.
-    Private Sub FitProcessFont() Handles lblProcess.Resize
-        ' Resize comes during InitializeComponent too, before the design font is kept.
-        If ProcessFont Is Nothing Then Exit Sub
-        Dim fitted As Font = ProcessFont
-        Dim room As Integer = lblProcess.ClientSize.Width - 4
-        Dim width As Integer = TextRenderer.MeasureText(lblProcess.Text, ProcessFont).Width
-        If width > room AndAlso room > 0 Then
-            fitted = New Font(ProcessFont.FontFamily, Math.Max(8.0!, ProcessFont.SizeInPoints * room / width), ProcessFont.Style)
-        End If
-        Dim previous As Font = lblProcess.Font
-        lblProcess.Font = fitted
-        If previous IsNot ProcessFont AndAlso previous IsNot fitted Then previous.Dispose()
     End Sub
 
     ' An alarm blinks its value in red; otherwise values are lit while the device is active.
@@ -451,16 +425,6 @@ Public Class ZENTATOR_Control
         For Each item As ToolStripMenuItem In menu.Items
             item.Checked = item.Tag Is currentUnits
         Next
-    End Sub
-
-    ' A left click on a units label opens its menu; a right click opens it as the label's
-    ' ContextMenuStrip. The rest of the control keeps frmMain's channel menu.
-    Private Sub UnitsLabel_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
-                                     Handles lblProcUnits.MouseClick, lblAmbUnits.MouseClick
-        Dim lbl As Label = CType(sender, Label)
-        If e.Button = MouseButtons.Left AndAlso lbl.ContextMenuStrip.Items.Count > 0 Then
-            lbl.ContextMenuStrip.Show(lbl, New Point(0, lbl.Height))
-        End If
     End Sub
 
     ' The user's choice converts the shown reading, so ProcessValue / AmbValue stay in the

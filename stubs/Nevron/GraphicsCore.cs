@@ -71,9 +71,3 @@ namespace Nevron.Dom
         public string FormatValue(double value) { return value.ToString(Format); }
     }
 }
-
-namespace Nevron.Utility
-{
-    /// <summary>frmMain.vb imports this namespace but calls nothing in it; this only makes it exist.</summary>
-    static class NamespaceMarker { }
-}

@@ -20,8 +20,6 @@ namespace Nevron.Chart.WinForm
         protected override Size DefaultSize { get { return new Size(400, 300); } }
         public NChart Chart { get; } = new NChart();
         public NImageExporter ImageExporter { get; }
-        /// <summary>The part of the control the data is drawn in.</summary>
-        public Rectangle PlotArea { get { return NChart.PlotArea(ClientRectangle); } }
         /// <summary>The axis value under a point of the control: X for the bottom axis, Y for the others.</summary>
         public double ValueAt(StandardAxis axis, Point point) { return Chart.ValueAt(axis, ClientRectangle, point); }
 
@@ -48,7 +46,6 @@ namespace Nevron.Chart.WinForm
         /// encoded image under the format's clipboard name.</summary>
         public void CopyToClipboard(NSize size, NResolution resolution, INImageFormat format)
         {
-            format = format ?? new NBitmapImageFormat();
             using (var b = new Bitmap(size.Width, size.Height))
             {
                 b.SetResolution(resolution.DpiX, resolution.DpiY);
