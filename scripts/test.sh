@@ -8,6 +8,7 @@ export MONO_IOMAP=all ZENTATOR_OPENER_DIR=${ZENTATOR_OPENER_DIR:-/tmp/zentator-o
 export PATH="$ZENTATOR_OPENER_DIR:$root/stubs/browser:$PATH"
 runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 status=0
+rm -f /tmp/zentator-tests.xml
 # A home of their own keeps the tests' settings (Mono's registry, user settings) apart
 HOME=$(mktemp -d) LD_PRELOAD="$root/stubs/ptyshim/ptyshim.so" timeout 1200 xvfb-run -a mono "$runner" \
   "$root/tests/ControlLib.Tests/bin/Debug/net48/ControlLib.Tests.dll" \

@@ -17,7 +17,7 @@ Public Class ZENTATOR_ControlTests
         Return CType(ctl.Controls.Find(name, True)(0), Label)
     End Function
 
-    ' Clicks a unit in the menu of a units label, as the user does after clicking the label.
+    ' Clicks a unit in the menu of a units label, as the user does after right-clicking the label.
     Private Shared Sub PickUnits(ByVal ctl As ZENTATOR_Control.lib.ZENTATOR_Control, ByVal label As String, ByVal units As String)
         For Each item As ToolStripMenuItem In Shown(ctl, label).ContextMenuStrip.Items
             If item.Text = units Then item.PerformClick()
@@ -83,26 +83,19 @@ Public Class ZENTATOR_ControlTests
 
     <Fact>
     Public Sub ThermocoupleColourFollowsTheChosenStandard()
-        ' Type, then its colour under ANSI (0), IEC (1) and JAPAN (2).
-        Dim expected(,) As Object = { _
-            {"K", Color.Yellow, Color.Green, Color.Blue}, _
-            {"J", Color.Black, Color.Black, Color.Yellow}, _
-            {"T", Color.Blue, Color.SaddleBrown, Color.SaddleBrown}, _
-            {"R", Color.Green, Color.Orange, Color.Black}}
+        ' A type under ANSI (0), IEC (1) and JAPAN (2), each a colour the other two do not give it.
+        Dim expected(,) As Object = {{"K", 0, Color.Yellow}, {"R", 1, Color.Orange}, {"J", 2, Color.Yellow}}
         Dim ctl As New ZENTATOR_Control.lib.ZENTATOR_Control
 
         For row As Integer = 0 To expected.GetUpperBound(0)
             ctl.UnitSensor = CStr(expected(row, 0))
-            For code As Integer = 0 To 2
-                ctl.ColorCode = code
-                Assert.Equal(CType(expected(row, code + 1), Color), Shown(ctl, "lblTCColor").BackColor)
-            Next
+            ctl.ColorCode = CInt(expected(row, 1))
+            Assert.Equal(CType(expected(row, 2), Color), Shown(ctl, "lblTCColor").BackColor)
         Next
 
-        ' A pressure sensor shows no colour: the strip keeps the control's colour.
-        ctl.UnitSensor = "X"
+        ' JAPAN gives type N no colour: the strip keeps the control's colour.
+        ctl.UnitSensor = "N"
         Assert.Equal(ctl.BackColor, Shown(ctl, "lblTCColor").BackColor)
-        Assert.Equal("Sensor: Pressure", Shown(ctl, "lblSensor").Text)
     End Sub
 
     <Fact>

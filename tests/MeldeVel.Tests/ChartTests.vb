@@ -1,68 +1,40 @@
-Imports System.Drawing.Printing
 Imports System.Reflection
-Imports System.Runtime.ExceptionServices
-Imports System.Threading
 Imports Nevron.Chart
 
 ''' <summary>
-''' Recording, save and open, legends, export and print preview, each through frmMain as the
-''' program builds it: the form is shown, so its Load runs, on a thread of the test's own.
+''' Recording, save and open, line options, the chart's mouse modes, export and printing, each
+''' through frmMain as the program builds it: the form is shown, so its Load runs, on a thread of
+''' the test's own.
 ''' </summary>
 Public Class ChartTests
 
-    ' Runs body on an STA thread with that thread's frmMain, shown, then disposes the form.
-    Private Shared Sub OnForm(ByVal body As Action(Of frmMain))
-        Dim failure As Exception = Nothing
-        Dim t As New Thread(Sub()
-                                Dim f As frmMain = Nothing
-                                Try
-                                    f = Global.MeldeVel.My.MyProject.Forms.frmMain
-                                    f.Show()
-                                    f.WindowState = FormWindowState.Normal
-                                    Application.DoEvents()
-                                    body(f)
-                                Catch ex As Exception
-                                    failure = ex
-                                End Try
-                                ' Stops what FormClosing stops, without its save prompt and settings
-                                Try
-                                    f.tmrRTChart.Enabled = False
-                                    For Each w As String In {"cWatcher", "dWatcher"}
-                                        TryCast(GetType(frmMain).GetProperty(w, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), IDisposable)?.Dispose()
-                                    Next
-                                    f.Dispose()
-                                Catch ex As Exception
-                                    failure = If(failure, ex)
-                                End Try
-                            End Sub)
-        t.SetApartmentState(ApartmentState.STA)
-        t.Start()
-        t.Join()
-        If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
-    End Sub
-
-    ' What dlgStartLog's OK stores: channel 1 with its ambient, channel 2 process only; the
-    ' interval is long enough that the real timer never ticks during a test.
-    Private Shared Sub ChooseChannels(ByVal f As frmMain, ByVal points As Integer, ByVal termination As Integer)
-        For i As Integer = 0 To 11
-            ChartDS(i).Enabled = i < 2
-            ChartDS(i).Visible = True
-            ChartDS(i).IncludeAmbient = i = 0
-            ChartDS(i).ProcColor = Color.Red.ToArgb
-            ChartDS(i).AmbColor = Color.Blue.ToArgb
-            ChartDS(i).PlotProcLeftAxis = True
-            ChartDS(i).PlotAmbLeftAxis = False
-        Next
-        LogInterval = 3600
-        MaxDataPoints = points
-        LogTermination = termination
+    ' File > Start Data Recording as the user answers dlgStartLog: channel 1 with its ambient and
+    ' channel 2 process only, both shown, an hour apart (the real timer never ticks during a test),
+    ' then stop or keep scrolling at the given number of points.
+    Private Shared Sub StartRecording(ByVal f As frmMain, ByVal points As String, ByVal stopAtEnd As Boolean)
         f.tcc(0).Description = "Oven"
+        f.tcc(0).ShowAmbient = True
         f.tcc(0).ProcessValue = 21.5D
         f.tcc(0).AmbValue = 19.2D
         f.tcc(1).Description = "Room"
         f.tcc(1).ProcessValue = 40D
-        f.SetLeftAxisLimits(0, 100)
-        f.SetRightAxisLimits(0, 100)
+        FormHost.WhenShown(Of dlgStartLog)(Sub(d)
+                                               For i As Integer = 0 To 11
+                                                   d.lstChannel.SetItemChecked(i, i < 2)
+                                               Next
+                                               d.lstChannel.SelectedIndex = 1
+                                               d.chkVisible.Checked = True
+                                               d.lstChannel.SelectedIndex = 0
+                                               d.chkVisible.Checked = True
+                                               d.chkAmb.Checked = True
+                                               d.cboInterval.SelectedItem = "1 Hour"
+                                               d.cboDataPoints.SelectedItem = points
+                                               d.btnStop.Checked = stopAtEnd
+                                               d.btnContinue.Checked = Not stopAtEnd
+                                               d.OK_Button.PerformClick()
+                                           End Sub)
+        f.ChangesMade = False ' as after a save: no prompt to save the last recording
+        f.mtsStartDataLog.PerformClick()
     End Sub
 
     ' n ticks of the recording timer
@@ -76,157 +48,198 @@ Public Class ChartTests
         Return CType(GetType(frmMain).GetField("tblData", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), DataTable)
     End Function
 
-    Private Shared Function Text(ByVal t As DataTable) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As DataColumn In t.Columns
-            sb.Append(c.ColumnName).Append("|")
-        Next
-        For Each r As DataRow In t.Rows
-            sb.AppendLine().Append(String.Join("|", r.ItemArray))
-        Next
-        Return sb.ToString
-    End Function
-
     <Fact>
     Public Sub RecordingAddsRowsAndPointsAndEndsOrScrollsAtTheLimit()
-        OnForm(Sub(f)
-                   ChooseChannels(f, 5, 0)
-                   f.StartDataLog()
-                   Tick(f, 3)
-                   ' 1-P, 1-A and 2-P, each with a point per row
-                   Assert.Equal(3, f.ncChart.Series.Count)
-                   Assert.Equal(4, Table(f).Rows.Count)
-                   For i As Integer = 0 To 2
-                       Assert.Equal(4, f.ncLine(i).Values.Count)
-                   Next
-                   Assert.Equal(f.tcc(0).LoggingProcessValue, f.ncLine(0).Values(3))
-                   Assert.Equal(f.tcc(0).LoggingAmbientValue, f.ncLine(1).Values(3))
-                   Tick(f, 3)
-                   Assert.Equal("Session Ended", f.lblStatusLog.Text)
-                   Assert.False(f.tmrRTChart.Enabled)
-                   Assert.Equal(6, Table(f).Rows.Count)
-                   Assert.Equal(6, f.ncLine(0).Values.Count)
+        FormHost.OnOwnForm(Sub(f)
+                               StartRecording(f, "1000", True)
+                               Tick(f, 3)
+                               ' 1-P, 1-A and 2-P, each with a point per row
+                               Assert.Equal(3, f.ncChart.Series.Count)
+                               Assert.Equal(4, Table(f).Rows.Count)
+                               For i As Integer = 0 To 2
+                                   Assert.Equal(4, f.ncLine(i).Values.Count)
+                               Next
+                               Assert.Equal(f.tcc(0).LoggingProcessValue, f.ncLine(0).Values(3))
+                               Assert.Equal(f.tcc(0).LoggingAmbientValue, f.ncLine(1).Values(3))
+                               Tick(f, 998)
+                               Assert.Equal("Session Ended", f.lblStatusLog.Text)
+                               Assert.False(f.tmrRTChart.Enabled)
+                               Assert.Equal(1001, Table(f).Rows.Count)
+                               Assert.Equal(1001, f.ncLine(0).Values.Count)
 
-                   ChooseChannels(f, 10, 1)
-                   f.StartDataLog()
-                   Tick(f, 15)
-                   Assert.True(f.tmrRTChart.Enabled)
-                   Assert.Equal(11, Table(f).Rows.Count)
-                   Assert.Equal(11, f.ncLine(2).Values.Count)
-                   ' A bottom axis label every MaxDataPoints / 5 points
-                   Assert.Equal(6, f.ncChart.Axis(StandardAxis.PrimaryX).Labels.Count)
-               End Sub)
+                               StartRecording(f, "1000", False)
+                               Tick(f, 1010)
+                               Assert.True(f.tmrRTChart.Enabled)
+                               Assert.Equal(1001, Table(f).Rows.Count)
+                               Assert.Equal(1001, f.ncLine(2).Values.Count)
+                               ' A bottom axis label every MaxDataPoints / 5 points
+                               Assert.Equal(6, f.ncChart.Axis(StandardAxis.PrimaryX).Labels.Count)
+                           End Sub)
     End Sub
 
     <Fact>
-    Public Sub SaveAndOpenGiveTheSameTableAndSeries()
-        OnForm(Sub(f)
-                   ChooseChannels(f, 10, 1)
-                   f.StartDataLog()
-                   Tick(f, 4)
-                   f.StopDataLog()
-                   Dim saved As String = Text(Table(f))
-                   Dim file As String = IO.Path.GetTempFileName()
-                   CallPrivate(f, "DataTable2CSV", file, ",")
-                   CallPrivate(f, "CSV2DataTable", file, ",")
-                   IO.File.Delete(file)
+    Public Sub SaveWritesTheTableAndOpenShowsTheFilesValues()
+        FormHost.OnOwnForm(Sub(f)
+                               StartRecording(f, "1000", False)
+                               Tick(f, 4)
+                               f.StopDataLog()
+                               Dim file As String = IO.Path.GetTempFileName()
+                               CallPrivate(f, "DataTable2CSV", file, ",")
+                               Dim saved() As String = IO.File.ReadAllLines(file)
+                               For Each r As DataRow In Table(f).Rows
+                                   Assert.Contains(String.Join(",", r.ItemArray), saved)
+                               Next
 
-                   Assert.Equal(saved, Text(Table(f)))
-                   Assert.Equal(3, f.ncChart.Series.Count)
-                   Dim names() As String = {"1-P", "1-A", "2-P"}
-                   For i As Integer = 0 To 2
-                       Assert.Equal(names(i), f.ncLine(i).Name)
-                       Assert.Equal(5, f.ncLine(i).Values.Count)
-                       For r As Integer = 0 To 4
-                           Assert.Equal(Double.Parse(CStr(Table(f).Rows(r).Item(i + 3))), f.ncLine(i).Values(r))
-                       Next
-                   Next
-                   Assert.Contains("2-P = Room", f.txtLogLegend.Text)
-               End Sub)
+                               ' The same file with other values, opened over the recording
+                               For i As Integer = 0 To saved.Length - 1
+                                   Dim cells() As String = saved(i).Split(","c)
+                                   If cells.Length = 6 AndAlso IsNumeric(cells(0)) Then
+                                       For c As Integer = 3 To 5
+                                           cells(c) = (100 * c + CInt(cells(0))).ToString & ".5"
+                                       Next
+                                       saved(i) = String.Join(",", cells)
+                                   End If
+                               Next
+                               IO.File.WriteAllLines(file, saved)
+                               CallPrivate(f, "CSV2DataTable", file, ",")
+                               IO.File.Delete(file)
+
+                               Assert.Equal(5, Table(f).Rows.Count)
+                               For i As Integer = 0 To 2
+                                   Assert.Equal(5, f.ncLine(i).Values.Count)
+                                   For r As Integer = 0 To 4
+                                       Assert.Equal(CStr(100 * (i + 3) + r) & ".5", Table(f).Rows(r).Item(i + 3))
+                                       Assert.Equal(100 * (i + 3) + r + 0.5, f.ncLine(i).Values(r))
+                                   Next
+                               Next
+                               Assert.Contains("2-P = Room", f.txtLogLegend.Text)
+                           End Sub)
     End Sub
 
     <Fact>
-    Public Sub LegendsListEverySeriesAndTheChartOnlyTheVisible()
-        OnForm(Sub(f)
-                   ChooseChannels(f, 10, 1)
-                   ChartDS(1).Visible = False
-                   f.StartDataLog()
-                   Assert.Contains("1-P = Oven  Process", f.txtLogLegend.Text)
-                   Assert.Contains("1-A = Oven  Ambient", f.txtLogLegend.Text)
-                   Assert.Contains("2-P = Room  Process", f.txtLogLegend.Text)
-                   Assert.Contains("1-A = Oven  Ambient", f.txtCLegend.Text)
-                   Assert.DoesNotContain("2-P", f.txtCLegend.Text)
-               End Sub)
+    Public Sub LineOptionsHideALineOnTheChartAndInItsLegendOnly()
+        FormHost.OnOwnForm(Sub(f)
+                               StartRecording(f, "1000", False)
+                               Assert.True(f.ncLine(2).Visible)
+                               FormHost.WhenShown(Of dlgLines)(Sub(d)
+                                                                   d.lstChannel.SelectedIndex = 1
+                                                                   d.chkVisible.Checked = False
+                                                                   d.OK_Button.PerformClick()
+                                                               End Sub)
+                               f.mtsLineOptions.PerformClick()
+
+                               Assert.False(f.ncLine(2).Visible)
+                               Assert.True(f.ncLine(1).Visible)
+                               Assert.Contains("1-A = Oven  Ambient", f.txtCLegend.Text)
+                               Assert.DoesNotContain("2-P", f.txtCLegend.Text)
+                               Assert.Contains("2-P = Room  Process", f.txtLogLegend.Text)
+                           End Sub)
+    End Sub
+
+    ' A mouse event of the chart, as the chart control raises it
+    Private Shared Sub Mouse(ByVal f As frmMain, ByVal handler As String, ByVal p As Point)
+        CallPrivate(f, handler, f.ncControl, New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0))
+    End Sub
+
+    <Fact>
+    Public Sub DataZoomShowsTheDraggedBoxAndTheFloatingCursorReadsThePointUnderIt()
+        FormHost.OnOwnForm(Sub(f)
+                               StartRecording(f, "1000", False)
+                               Tick(f, 10)
+                               f.TabControl1.SelectedIndex = 1
+                               Application.DoEvents()
+                               Dim a As New Point(f.ncControl.Width \ 4, f.ncControl.Height \ 4)
+                               Dim b As New Point(f.ncControl.Width \ 2, f.ncControl.Height \ 2)
+                               Dim axes() As StandardAxis = {StandardAxis.PrimaryX, StandardAxis.PrimaryY, StandardAxis.SecondaryY}
+                               Dim expected As New List(Of Double())
+                               For Each axis As StandardAxis In axes
+                                   expected.Add(New Double() {f.ncControl.ValueAt(axis, a), f.ncControl.ValueAt(axis, b)})
+                               Next
+
+                               f.mtsDataZoom.PerformClick()
+                               Mouse(f, "ncControl_MouseDown", a)
+                               Mouse(f, "ncControl_MouseMove", b)
+                               Mouse(f, "ncControl_MouseUp", b)
+                               For i As Integer = 0 To 2
+                                   Assert.Equal(Math.Min(expected(i)(0), expected(i)(1)), f.ncChart.Axis(axes(i)).Min, 6)
+                                   Assert.Equal(Math.Max(expected(i)(0), expected(i)(1)), f.ncChart.Axis(axes(i)).Max, 6)
+                               Next
+
+                               f.mtsFloatCursor.PerformClick()
+                               Mouse(f, "ncControl_MouseMove", a)
+                               Dim n As Integer = CInt(Math.Round(f.ncControl.ValueAt(StandardAxis.PrimaryX, a)))
+                               Assert.Equal("Point: " & n, f.lblCursorPoint.Text)
+                               Assert.Equal(Table(f).Rows(n).Item(1) & " " & Table(f).Rows(n).Item(2), f.lblCursorX.Text)
+                               Assert.Equal("Value: " & f.ncControl.ValueAt(StandardAxis.PrimaryY, a).ToString("0.0"), f.lblCursorY.Text)
+                           End Sub)
     End Sub
 
     <Fact>
     Public Sub ExportCopiesAPictureOfTheChart()
-        OnForm(Sub(f)
-                   ChooseChannels(f, 10, 1)
-                   f.StartDataLog()
-                   Tick(f, 5)
-                   f.TabControl1.SelectedIndex = 1
-                   Application.DoEvents()
-                   Dim eg As New SollaTra.lib.ExportGraph
-                   eg.ChartObject = f.ncControl
-                   eg.Show()
-                   Application.DoEvents()
-                   CallPrivate(eg, "btnCopy_Click", Nothing, EventArgs.Empty)
-                   eg.Dispose()
-
-                   ' Windows keeps the bitmap; Mono keeps only the encoded image stream.
-                   Dim data As IDataObject = Clipboard.GetDataObject()
-                   Dim picture As Bitmap = CType(Clipboard.GetImage(), Bitmap)
-                   For Each name As String In data.GetFormats()
-                       If picture Is Nothing AndAlso TypeOf data.GetData(name) Is IO.Stream Then picture = New Bitmap(CType(data.GetData(name), IO.Stream))
-                   Next
-                   Assert.NotNull(picture)
-                   Assert.Equal(f.ncControl.Size, picture.Size)
-                   Dim red As Boolean = False
-                   For x As Integer = 0 To picture.Width - 1 Step 2
-                       For y As Integer = 0 To picture.Height - 1
-                           Dim c As Color = picture.GetPixel(x, y)
-                           red = red Or (c.R > 200 And c.G < 80 And c.B < 80)
-                       Next
-                   Next
-                   Assert.True(red, "the red line of channel 1 is in the picture")
-
-                   ' As the menu shows it: its Close button gives the main window back
-                   Dim closer As New Windows.Forms.Timer With {.Interval = 300}
-                   AddHandler closer.Tick, Sub()
-                                               closer.Stop()
-                                               For Each open As Form In Application.OpenForms
-                                                   If TypeOf open Is SollaTra.lib.ExportGraph Then
-                                                       CallPrivate(open, "btnClose_Click", Nothing, EventArgs.Empty)
-                                                       Exit For
-                                                   End If
-                                               Next
-                                           End Sub
-                   closer.Start()
-                   f.mtsExportChart.PerformClick()
-                   Assert.True(f.Enabled)
-               End Sub)
+        FormHost.OnOwnForm(Sub(f)
+                               StartRecording(f, "1000", False)
+                               Tick(f, 5)
+                               f.TabControl1.SelectedIndex = 1
+                               Application.DoEvents()
+                               Dim picture As Bitmap = Nothing
+                               FormHost.WhenShown(Of SollaTra.lib.ExportGraph)(Sub(eg)
+                                                                                   CallPrivate(eg, "btnCopy_Click", Nothing, EventArgs.Empty)
+                                                                                   ' Windows keeps the bitmap; Mono keeps only the encoded image stream.
+                                                                                   Dim data As IDataObject = Clipboard.GetDataObject()
+                                                                                   picture = CType(Clipboard.GetImage(), Bitmap)
+                                                                                   For Each name As String In data.GetFormats()
+                                                                                       If picture Is Nothing AndAlso TypeOf data.GetData(name) Is IO.Stream Then picture = New Bitmap(CType(data.GetData(name), IO.Stream))
+                                                                                   Next
+                                                                                   CallPrivate(eg, "btnClose_Click", Nothing, EventArgs.Empty)
+                                                                               End Sub)
+                               f.mtsExportChart.PerformClick()
+                               ' Its Close button gives the main window back
+                               Assert.True(f.Enabled)
+                               Assert.NotNull(picture)
+                               Assert.Equal(f.ncControl.Size, picture.Size)
+                               Dim red As Boolean = False
+                               For x As Integer = 0 To picture.Width - 1 Step 2
+                                   For y As Integer = 0 To picture.Height - 1
+                                       Dim c As Color = picture.GetPixel(x, y)
+                                       red = red Or (c.R > 200 And c.G < 80 And c.B < 80)
+                                   Next
+                               Next
+                               Assert.True(red, "the red line of channel 1 is in the picture")
+                           End Sub)
     End Sub
 
+    ' Jobs the printer (cups-pdf) has finished
+    Private Shared Function CompletedJobs() As Integer
+        Dim lpstat As Process = Process.Start(New ProcessStartInfo("lpstat", "-W completed -o") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim jobs As String = lpstat.StandardOutput.ReadToEnd()
+        lpstat.WaitForExit()
+        Return jobs.Split(New Char() {ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries).Length
+    End Function
+
     <Fact>
-    Public Sub PrintPreviewAndPrinterMakeAPageForEachTab()
-        OnForm(Sub(f)
-                   ChooseChannels(f, 10, 1)
-                   f.StartDataLog()
-                   Tick(f, 3)
-                   For tab As Integer = 0 To 2
-                       f.TabControl1.SelectedIndex = tab
-                       Application.DoEvents()
-                       If tab = 0 Then f.m_PrintBitmap = f.GetFormImage()
-                       Dim preview As New PreviewPrintController
-                       f.PrintDoc.PrintController = preview
-                       f.PrintDoc.Print()
-                       Assert.NotEmpty(preview.GetPreviewPageInfo())
-                       ' and on the printer (cups-pdf)
-                       f.PrintDoc.PrintController = New StandardPrintController
-                       f.PrintDoc.Print()
-                   Next
-               End Sub)
+    Public Sub PrintPreviewShowsEachTabAndPrintAfterItReachesThePrinter()
+        FormHost.OnOwnForm(Sub(f)
+                               StartRecording(f, "1000", False)
+                               Tick(f, 3)
+                               Dim pages As Integer
+                               AddHandler f.PrintDoc.PrintPage, Sub(s, e) pages += 1
+                               For tab As Integer = 0 To 2
+                                   f.TabControl1.SelectedIndex = tab
+                                   Application.DoEvents()
+                                   pages = 0
+                                   FormHost.WhenShown(Of PrintPreviewDialog)(Sub(d)
+                                                                                 FormHost.WaitFor(Function() pages > 0, 10000)
+                                                                                 d.Close()
+                                                                             End Sub)
+                                   f.mtsPrintPreview.PerformClick()
+                                   Assert.True(pages > 0, "a preview page of tab " & tab)
+                               Next
+
+                               Dim done As Integer = CompletedJobs()
+                               FormHost.WhenShown(Of Form)(Sub(d) CType(d.AcceptButton, Button).PerformClick(), "Print")
+                               f.mtsPrint.PerformClick()
+                               Assert.True(FormHost.WaitFor(Function() CompletedJobs() > done, 30000), "the printer received the page")
+                           End Sub)
     End Sub
 
 End Class

@@ -70,23 +70,39 @@ Public Class DeviceTests
         Return Nothing
     End Function
 
-    ' Asks the sensor for a reading and hands its reply to sp_DataReceived, as the port would.
+    ' Ticks the poll timer until the sensor has answered (a humidity probe is asked one tick in
+    ' four), then hands the reply to sp_DataReceived, as the port would.
     Private Shared Sub Poll(ByVal f As frmMain, ByVal serial As String)
         Dim sp As IO.Ports.SerialPort = Port(serial).SP
         sp.DiscardInBuffer()
-        sp.Write("PA" & vbCr)
-        Thread.Sleep(150)
+        For i As Integer = 1 To 4
+            CallPrivate(f, "tmrXmit_Tick", f.tmrXmit, EventArgs.Empty)
+            Thread.Sleep(150)
+            If sp.BytesToRead > 0 Then Exit For
+        Next
         CallPrivate(f, "sp_DataReceived", sp, Nothing)
     End Sub
 
-    ' No offsets, no alarms, °F.
+    ' No offsets, no alarms, °F, no reading yet.
     Private Shared Sub Reset(ByVal f As frmMain, ByVal t As Integer)
         TD(t).Offset.ProcValue = 0
         TD(t).Offset.AmbValue = 0
+        TD(t).Offset.Units = "°F"
         TD(t).Alarm.Hi.Enable = False
         TD(t).Alarm.Lo.Enable = False
+        TD(t).Alarm.Units = "°F"
         f.tcc(t).ProcUnits = "°F"
         f.tcc(t).AmbUnits = "°F"
+        f.tcc(t).AmbValue = 0
+    End Sub
+
+    ' Tools > Configure on a channel, answered with a serial and OK.
+    Private Shared Sub Configure(ByVal f As frmMain, ByVal channel As Integer, ByVal serial As String)
+        FormHost.WhenShown(Of dlgConfigure)(Sub(d)
+                                                d.cboSerial.SelectedItem = serial
+                                                d.OK_Button.PerformClick()
+                                            End Sub)
+        CallPrivate(f, "Configure_TCC", channel)
     End Sub
 
     <Fact>
@@ -126,22 +142,22 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
-    Public Sub AReplyShowsInTheChannelsUnitsWithOffsetsAndAlarms()
+    Public Sub AReplyShowsInTheChannelsUnitsWithOffsetsAndAlarmsInTheirOwn()
         FormHost.OnUi(Sub()
                           Dim f As frmMain = Form()
                           Dim t As Integer = Channel(f, TC), h As Integer = Channel(f, RH)
                           Try
                               Reset(f, t)
-                              f.tcc(t).AmbUnits = "°F"
                               Poll(f, TC)
                               Dim procF As Decimal = f.tcc(t).ProcessValue, ambF As Decimal = f.tcc(t).AmbValue
                               Assert.InRange(procF, 40D, 105D)
                               Assert.InRange(ambF, 70D, 80D)
 
+                              ' Offsets and alarms set in °F, the channel now in °C
                               f.tcc(t).ProcUnits = "°C"
                               f.tcc(t).AmbUnits = "°C"
-                              TD(t).Offset.ProcValue = 10
-                              TD(t).Offset.AmbValue = -1
+                              TD(t).Offset.ProcValue = 18
+                              TD(t).Offset.AmbValue = -1.8D
                               Poll(f, TC)
                               Dim procC As Decimal = f.tcc(t).ProcessValue
                               Assert.InRange(procC, (procF - 32) / 1.8D + 9, (procF - 32) / 1.8D + 11)
@@ -150,12 +166,15 @@ Public Class DeviceTests
                               Assert.False(f.tcc(t).BlinkAmb)
 
                               TD(t).Alarm.Hi.Enable = True
-                              TD(t).Alarm.Hi.Value = procC - 20
+                              TD(t).Alarm.Hi.Value = procC * 1.8D + 32 - 10
                               Poll(f, TC)
                               Assert.True(f.tcc(t).BlinkProc)
                               TD(t).Alarm.Hi.Enable = False
                               TD(t).Alarm.Lo.Enable = True
-                              TD(t).Alarm.Lo.Value = procC + 20
+                              TD(t).Alarm.Lo.Value = procC * 1.8D + 32 - 10
+                              Poll(f, TC)
+                              Assert.False(f.tcc(t).BlinkProc)
+                              TD(t).Alarm.Lo.Value = procC * 1.8D + 32 + 10
                               Poll(f, TC)
                               Assert.True(f.tcc(t).BlinkProc)
 
@@ -174,21 +193,52 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
-    Public Sub AdvancedSettingsReachTheSensor()
+    Public Sub ConfigureMovesTheSensorToAnotherChannelWithItsDecimals()
+        FormHost.OnUi(Sub()
+                          Dim f As frmMain = Form()
+                          Dim saved() As TcData = CType(TD.Clone, TcData())
+                          Dim t As Integer = Channel(f, TC)
+                          Dim target As Integer = Array.FindIndex(TD, Function(d) d.Serial = "")
+                          Dim reading As Decimal = f.tcc(t).ProcessValue
+                          f.tcc(target).DPlaces = 0 ' as a sensor without decimals left it
+                          Try
+                              Configure(f, target, TC)
+                              Assert.Equal(TC, TD(target).Serial)
+                              Assert.Equal("UTC-USB", f.tcc(target).UnitID)
+                              Assert.Equal(reading, f.tcc(target).ProcessValue)
+                              Assert.Equal("", TD(t).Serial)
+                              Assert.Equal("Untitled...", f.tcc(t).Description)
+
+                              Poll(f, TC)
+                              Assert.Equal(target, Channel(f, TC))
+                              Assert.Equal(1, f.tcc(target).DPlaces)
+                          Finally
+                              Configure(f, t, TC)
+                              Array.Copy(saved, TD, 12)
+                              PutSettings()
+                              Poll(f, TC)
+                          End Try
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AdvancedSettingsFromConfigureReachTheSensor()
         FormHost.OnUi(Sub()
                           Dim f As frmMain = Form()
                           Dim spd As SerialPortData = Port(TC)
-                          EditChannel = Channel(f, TC)
-                          MeldeVel.My.MyProject.Forms.dlgConfigure.cboSerial.Items.Add(TC)
-                          MeldeVel.My.MyProject.Forms.dlgConfigure.cboSerial.SelectedItem = TC
-                          f.tmrXmit.Stop()
-                          spd.SP.DiscardInBuffer()
-                          Dim dlg As dlgAdvanced = MeldeVel.My.MyProject.Forms.dlgAdvanced
-                          dlg.Show()
-                          dlg.cboTCType.SelectedItem = "J"
-                          dlg.updnIIRFilter.Value = 12
-                          dlg.updnMAFilter.Value = 6
-                          dlg.OK_Button.PerformClick()
+                          Dim t As Integer = Channel(f, TC)
+                          FormHost.WhenShown(Of dlgConfigure)(Sub(d)
+                                                                  FormHost.WhenShown(Of dlgAdvanced)(Sub(a)
+                                                                                                         a.cboTCType.SelectedItem = "J"
+                                                                                                         a.updnIIRFilter.Value = 12
+                                                                                                         a.updnMAFilter.Value = 6
+                                                                                                         a.OK_Button.PerformClick()
+                                                                                                     End Sub)
+                                                                  d.btnAdvanced.PerformClick()
+                                                                  d.Cancel_Button.PerformClick()
+                                                              End Sub)
+                          CallPrivate(f, "Configure_TCC", t)
+                          Assert.Equal("J", f.tcc(t).UnitSensor)
 
                           f.tmrXmit.Stop()
                           Thread.Sleep(100)
@@ -196,13 +246,24 @@ Public Class DeviceTests
                           Assert.Equal("J", CallPrivate(f, "get_unit_param", spd, "TCTYPE"))
                           Assert.Equal("12", CallPrivate(f, "get_unit_param", spd, "IFILTER"))
                           Assert.Equal("6", CallPrivate(f, "get_unit_param", spd, "MFILTER"))
-                          Assert.Equal("J", spd.UnitSensor)
                           f.tmrXmit.Start()
                       End Sub)
     End Sub
 
+    ' True while this process holds the terminal open
+    Private Shared Function HeldOpen(ByVal terminal As String) As Boolean
+        For Each fd As String In Directory.GetFiles("/proc/self/fd")
+            Try
+                If Mono.Unix.UnixPath.ReadLink(fd) = terminal Then Return True
+            Catch ex As Exception
+                ' closed meanwhile
+            End Try
+        Next
+        Return False
+    End Function
+
     <Fact>
-    Public Sub ASensorThatDoesNotAnswerIsNotFound()
+    Public Sub ASensorThatDoesNotAnswerIsProbedAndLetGo()
         Const silent As String = "TC7003"
         FormHost.OnUi(Sub() Form())
         plugged.PlugIn("USBTCK1", silent)
@@ -212,7 +273,15 @@ Public Class DeviceTests
             ' The rescan's FindDevice gives up on it (Mono: ReadExisting times out, see GetUSBSerialPorts)
             FormHost.OnUi(Sub()
                               Dim f As frmMain = FormHost.MainForm()
+                              Dim terminal As String = Mono.Unix.UnixPath.ReadLink("/dev/ttyUSB-" & silent)
+                              Dim probed As Boolean = False
+                              Dim look As New Windows.Forms.Timer With {.Interval = 20}
+                              AddHandler look.Tick, Sub() probed = probed OrElse HeldOpen(terminal)
+                              look.Start()
                               Assert.False(FormHost.WaitFor(Function() Port(silent) IsNot Nothing, 10000))
+                              look.Dispose()
+                              Assert.True(probed, "its port was opened")
+                              Assert.False(HeldOpen(terminal), "and let go")
                               Assert.Equal(-1, Channel(f, silent))
                               Assert.True(f.SpEventsOk)
                           End Sub)

@@ -87,6 +87,77 @@ Public Module FormHost
     End Function
 
     ''' <summary>
+    ''' Answers the next dialog of type T (with that title, if given) once it shows: a modal dialog
+    ''' returns only when answer has closed it. UI thread of the dialog only.
+    ''' </summary>
+    Public Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T), Optional ByVal title As String = Nothing)
+        Dim look As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler look.Tick, Sub()
+                                  For Each open As Form In Application.OpenForms
+                                      If TypeOf open Is T AndAlso open.Visible AndAlso (title Is Nothing OrElse open.Text = title) Then
+                                          look.Dispose()
+                                          answer(CType(open, T))
+                                          Exit For
+                                      End If
+                                  Next
+                              End Sub
+        look.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Runs body on an STA thread with that thread's own frmMain, shown, then disposes the form.
+    ''' The UI thread waits meanwhile: libgdiplus does not draw on two threads at once.
+    ''' </summary>
+    Public Sub OnOwnForm(ByVal body As Action(Of frmMain))
+        Dim failure As Exception = Nothing
+        Dim t As New Thread(Sub()
+                                Dim f As frmMain = Nothing
+                                Try
+                                    f = Global.MeldeVel.My.MyProject.Forms.frmMain
+                                    f.Show()
+                                    f.WindowState = FormWindowState.Normal
+                                    Application.DoEvents()
+                                    body(f)
+                                Catch ex As Exception
+                                    failure = ex
+                                End Try
+                                ' Stops what FormClosing stops, without its save prompt and settings
+                                Try
+                                    f.tmrRTChart.Enabled = False
+                                    For Each w As String In {"cWatcher", "dWatcher"}
+                                        TryCast(GetType(frmMain).GetProperty(w, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), IDisposable)?.Dispose()
+                                    Next
+                                    f.Dispose()
+                                Catch ex As Exception
+                                    failure = If(failure, ex)
+                                End Try
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        OnUi(Sub()
+                 t.Start()
+                 t.Join()
+             End Sub)
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    ''' <summary>
+    ''' The addresses that the browser stand-ins (stubs/browser) are asked to open while action
+    ''' runs, one line each, after a wait for late ones.
+    ''' </summary>
+    Public Function BrowserLog(ByVal action As Action) As String()
+        Dim log As String = Path.GetTempFileName()
+        Environment.SetEnvironmentVariable("ZENTATOR_BROWSER_LOG", log)
+        Try
+            action()
+            Thread.Sleep(2000)
+            Return File.ReadAllLines(log)
+        Finally
+            Environment.SetEnvironmentVariable("ZENTATOR_BROWSER_LOG", Nothing)
+            File.Delete(log)
+        End Try
+    End Function
+
+    ''' <summary>
     ''' Calls a private method of the program's, as its own event or caller would.
     ''' </summary>
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object

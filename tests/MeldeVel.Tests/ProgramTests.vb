@@ -1,6 +1,6 @@
 ''' <summary>
-''' Settings kept between runs, and the channel jobs of the Channels menu and the channel's own
-''' menu, through frmMain as the program makes it.
+''' Settings kept between runs, the channel jobs of the Channels menu and the channel's own menu,
+''' the Help menu and the fatal error dialog, through frmMain as the program makes it.
 ''' </summary>
 Public Class ProgramTests
 
@@ -43,50 +43,6 @@ Public Class ProgramTests
             LeftAxis = savedAxis
             PutSettings()
         End Try
-    End Sub
-
-    <Fact>
-    Public Sub ConfigureMovesAUnitToAnotherChannel()
-        FormHost.OnUi(Sub()
-                          Dim f As frmMain = FormHost.MainForm()
-                          Dim saved() As TcData = CType(TD.Clone, TcData())
-                          Dim unit As New SerialPortData With {.Serial = "MOVE1", .PortName = "test-port", .UnitName = "UTC-USB", .UnitSensor = "K"}
-                          Dim dialog As dlgConfigure = MeldeVel.My.MyProject.Forms.dlgConfigure
-                          Dim choose As EventHandler = Sub(s, e)
-                                                           dialog.cboSerial.SelectedItem = "MOVE1"
-                                                           dialog.OK_Button.PerformClick()
-                                                       End Sub
-                          USBSerialPorts.Add(unit, unit.PortName)
-                          AddHandler dialog.Shown, choose
-                          Try
-                              TD(2).Serial = "MOVE1"
-                              TD(2).Description = "Kiln"
-                              TD(5).Serial = ""
-                              f.tcc(2).Serial = "MOVE1"
-                              f.tcc(2).Description = "Kiln"
-                              f.tcc(2).ProcessValue = 72.5D
-                              f.tcc(5).Serial = ""
-
-                              CallPrivate(f, "Configure_TCC", 5)
-
-                              Assert.Equal("MOVE1", TD(5).Serial)
-                              Assert.Equal("MOVE1", f.tcc(5).Serial)
-                              Assert.Equal("UTC-USB", f.tcc(5).UnitID)
-                              Assert.Equal(72.5D, f.tcc(5).ProcessValue)
-                              Assert.Equal("", TD(2).Serial)
-                              Assert.Equal("", f.tcc(2).Serial)
-                              Assert.Equal("Untitled...", f.tcc(2).Description)
-                          Finally
-                              RemoveHandler dialog.Shown, choose
-                              USBSerialPorts.Remove(unit.PortName)
-                              Array.Copy(saved, TD, 12)
-                              For i As Integer = 0 To 11
-                                  f.tcc(i).Serial = TD(i).Serial
-                                  f.tcc(i).Description = TD(i).Description
-                              Next
-                              PutSettings()
-                          End Try
-                      End Sub)
     End Sub
 
     <Fact>
@@ -156,6 +112,81 @@ Public Class ProgramTests
                                   f.tcc(i).Active = active(i)
                               Next
                           End Try
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub IecColourCodeChangesTheChannelsStripsAndIsKept()
+        FormHost.OnUi(Sub()
+                          Dim f As frmMain = FormHost.MainForm()
+                          Dim sensor As String = f.tcc(7).UnitSensor
+                          Dim strip As Label = CType(f.tcc(7).Controls.Find("lblTCColor", True)(0), Label)
+                          Try
+                              f.tcc(7).UnitSensor = "K"
+                              f.mtsColorANSI.PerformClick()
+                              Assert.Equal(Color.Yellow, strip.BackColor)
+
+                              f.mtsColorIEC.PerformClick()
+                              Assert.Equal(1, TCColorCode)
+                              Assert.Equal(Color.Green, strip.BackColor)
+                              TCColorCode = 0
+                              GetSettings()
+                              Assert.Equal(1, TCColorCode)
+                          Finally
+                              f.mtsColorANSI.PerformClick()
+                              f.tcc(7).UnitSensor = sensor
+                          End Try
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheMainWindowKeepsTheUnitsTheUserChose()
+        FormHost.OnOwnForm(Sub(f)
+                               Dim units As Label = CType(f.tcc(3).Controls.Find("lblProcUnits", True)(0), Label)
+                               For Each item As ToolStripItem In units.ContextMenuStrip.Items
+                                   If item.Text = "°C" Then item.PerformClick()
+                               Next
+                               f.Close()
+                               TD(3).ProcUnits = ""
+                               GetSettings()
+                               Assert.Equal("°C", TD(3).ProcUnits)
+                               TD(3).ProcUnits = "°F"
+                               PutSettings()
+                           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HelpOpensTheManualAndTheServicePageInTheBrowser()
+        Dim opened() As String = Nothing
+        FormHost.OnUi(Sub()
+                          Dim f As frmMain = FormHost.MainForm()
+                          opened = FormHost.BrowserLog(Sub()
+                                                           f.TJUSBToolStripMenuItem.PerformClick()
+                                                           f.mtsOnline.PerformClick()
+                                                       End Sub)
+                      End Sub)
+        Array.Sort(opened)
+        Assert.Equal(New String() {"iexplore.exe http://www.vendor.example/cservice/contactus.html", _
+                                   "iexplore.exe http://www.vendor.example/manuals/manualpdf/M4707.pdf"}, opened)
+    End Sub
+
+    <Fact>
+    Public Sub FatalErrorDialogShowsTheExceptionAndOkClosesIt()
+        Dim problem As New InvalidOperationException("The port went away")
+        FormHost.OnUi(Sub()
+                          ' The form as FatalExceptionDialog.Show builds it; Show itself would end the runner
+                          Dim dialog As Object = Activator.CreateInstance(GetType(FatalError.FatalExceptionDialog), _
+                              Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, New Object() {problem}, Nothing)
+                          Using form As Form = CType(dialog, FatalError.FatalExceptionDialog).Form
+                              Dim text As TextBox = Nothing
+                              FormHost.WhenShown(Of Form)(Sub(d)
+                                                              text = CType(d.Controls(0).Controls(1), TextBox)
+                                                              CType(d.Controls(0).Controls(2), Button).PerformClick()
+                                                          End Sub, "Fatal Error")
+                              Assert.Equal(DialogResult.OK, form.ShowDialog())
+                              Assert.False(form.Visible)
+                              Assert.Equal(problem.ToString, text.Text)
+                          End Using
                       End Sub)
     End Sub
 

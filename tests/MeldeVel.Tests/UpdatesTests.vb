@@ -54,4 +54,23 @@ Public Class UpdatesTests
         Check(Nothing, Sub(form) Assert.Equal("Error contacting update server.", form._uxStatus.Text))
     End Sub
 
+    <Fact>
+    Public Sub DownloadInACheckOpenedAgainOpensTheFeedsAddressOnce()
+        Dim opened() As String = Nothing
+        FormHost.OnUi(Sub()
+                          Dim f As frmMain = FormHost.MainForm()
+                          opened = FormHost.BrowserLog(Sub()
+                                                           For Each download As Boolean In {False, True}
+                                                               FormHost.WhenShown(Of UpdatesForm)(Sub(form)
+                                                                                                      FormHost.WaitFor(Function() form._uxDownloadButton.Visible, 20000)
+                                                                                                      If download Then form._uxDownloadButton.PerformClick()
+                                                                                                      form.Close()
+                                                                                                  End Sub)
+                                                               f.CheckForUpdatesToolStripMenuItem.PerformClick()
+                                                           Next
+                                                       End Sub)
+                      End Sub)
+        Assert.Equal(New String() {"xdg-open ftp://ftp.peldenor.example/public/DASGroup/products/meldevel/setup.exe"}, opened)
+    End Sub
+
 End Class
