@@ -15,7 +15,7 @@ Friend Structure CalOffsetData
     Public Sub ReadXmlSettings(ByVal xml As XmlReader)
         Using xml
             xml.ReadStartElement()
-            Do While xml.Read
+            Do Until xml.EOF
                 If (xml.NodeType = XmlNodeType.Element) Then
                     Select Case xml.LocalName
                         Case "ProcValue"
@@ -24,7 +24,11 @@ Friend Structure CalOffsetData
                             Me.AmbValue = xml.ReadElementContentAsDecimal()
                         Case "Units"
                             Me.Units = xml.ReadElementContentAsString()
+                        Case Else
+                            xml.Skip()
                     End Select
+                Else
+                    xml.Read()
                 End If
             Loop
         End Using
@@ -60,14 +64,18 @@ Friend Structure AlarmProperty
     Public Sub ReadXmlSettings(ByVal xml As XmlReader)
         Using xml
             xml.ReadStartElement()
-            Do While xml.Read
+            Do Until xml.EOF
                 If (xml.NodeType = XmlNodeType.Element) Then
                     Select Case xml.LocalName
                         Case "Enable"
                             Me.Enable = xml.ReadElementContentAsBoolean()
                         Case "Value"
                             Me.Value = xml.ReadElementContentAsDecimal()
+                        Case Else
+                            xml.Skip()
                     End Select
+                Else
+                    xml.Read()
                 End If
             Loop
         End Using
@@ -94,7 +102,7 @@ Friend Structure AlarmData
     Public Sub ReadXmlSettings(ByVal xml As XmlReader)
         Using xml
             xml.ReadStartElement()
-            Do While xml.Read
+            Do Until xml.EOF
                 If (xml.NodeType = XmlNodeType.Element) Then
                     Select Case xml.LocalName
                         Case "Hi"
@@ -106,7 +114,11 @@ Friend Structure AlarmData
                             Me.Lo.ReadXmlSettings(xml.ReadSubtree)
                         Case "Units"
                             Me.Units = xml.ReadElementContentAsString()
+                        Case Else
+                            xml.Skip()
                     End Select
+                Else
+                    xml.Read()
                 End If
             Loop
         End Using
@@ -143,7 +155,7 @@ Public Structure ChartDataSource
     Public Sub ReadXmlSettings(ByVal xml As XmlReader)
         Using xml
             xml.ReadStartElement()
-            Do While xml.Read
+            Do Until xml.EOF
                 If (xml.NodeType = XmlNodeType.Element) Then
                     Select Case xml.LocalName
                         Case "Enabled"
@@ -160,7 +172,11 @@ Public Structure ChartDataSource
                             Me.PlotProcLeftAxis = xml.ReadElementContentAsBoolean()
                         Case "PlotAmbLeftAxis"
                             Me.PlotAmbLeftAxis = xml.ReadElementContentAsBoolean()
+                        Case Else
+                            xml.Skip()
                     End Select
+                Else
+                    xml.Read()
                 End If
             Loop
         End Using

@@ -17,7 +17,7 @@ Structure TcData
     Sub ReadXmlSettings(ByVal xml As Xml.XmlReader)
         Using xml
             xml.ReadStartElement()  'TcSettings
-            Do While xml.Read      'read each child element and parse as necessary
+            Do Until xml.EOF      'read each child element and parse as necessary
                 If xml.NodeType = System.Xml.XmlNodeType.Element Then
                     Select Case xml.LocalName
                         Case "Serial"
@@ -34,7 +34,11 @@ Structure TcData
                             Alarm.ReadXmlSettings(xml.ReadSubtree)
                         Case "Offset"
                             Offset.ReadXmlSettings(xml.ReadSubtree)
+                        Case Else
+                            xml.Skip()
                     End Select
+                Else
+                    xml.Read()
                 End If
             Loop
         End Using

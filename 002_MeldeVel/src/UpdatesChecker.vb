@@ -57,7 +57,7 @@ Friend Class UpdatesChecker
                 ' Without a channel element nothing is read, and Finished still fires with the
                 ' earlier values, which are empty on a first run.
                 If xml.ReadToFollowing("channel") Then      'skip down to the relevant part of the xml
-                    Do While xml.Read()    'look through all of the xml nodes until we've got the download folder.  This will be under "link"
+                    Do Until xml.EOF    'look through all of the xml nodes until we've got the download folder.  This will be under "link"
                         If xml.IsStartElement("link") Then
                             ' Each link outside an item overwrites the one before it, so the last
                             ' wins. Links inside items are consumed by the subtree reader below.
@@ -74,6 +74,8 @@ Friend Class UpdatesChecker
                                     End If
                                 Loop
                             End Using
+                        Else
+                            xml.Read()
                         End If
                     Loop       'documents possibly contain multiple versions, but here we are only concerned with the latest.
                 End If

@@ -3,8 +3,14 @@ Public Class dlgConfigureChart
     Public FormLoaded As Boolean = False
 
     Private Sub OK_Button_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OK_Button.Click
-        ' CInt throws on empty or non-numeric text and rounds decimals to even, so "2.5" gives 2.
-        ' Each value is stored as soon as it is parsed.
+        ' A box that is empty or not a number keeps the dialog open, selected, with nothing stored.
+        ' CInt rounds decimals to even, so "2.5" gives 2.
+        For Each box As TextBox In New TextBox() {txtLeftAxisMax, txtLeftAxisMin, txtRightAxisMax, txtRightAxisMin}
+            If Not IsNumeric(box.Text) Then
+                box.Focus()
+                Exit Sub
+            End If
+        Next
         LeftAxis.Max = CInt(txtLeftAxisMax.Text)
         LeftAxis.Min = CInt(txtLeftAxisMin.Text)
         ' Only a strictly larger minimum is corrected, so equal values stay equal; with Min 50 and

@@ -4,6 +4,8 @@ Imports System.Drawing
 Public Class dlgStartLog
     Public Accum As Integer
     Public Interval As Integer
+    ' The point count chosen here; OK stores it in MaxDataPoints, Cancel leaves that as it was.
+    Public DataPoints As Integer
     ''' <summary>
     ''' Index 0 to 11 maps to the twelve channels, in lstChannel order.
     ''' </summary>
@@ -122,6 +124,11 @@ Public Class dlgStartLog
         If lstChannel.CheckedItems.Count = 1 And e.NewValue = CheckState.Unchecked Then
             OK_Button.Enabled = False
         End If
+        ' The selected channel's groups follow its new check state, as on selecting it.
+        If e.Index = lstChannel.SelectedIndex Then
+            grpOptions.Enabled = (e.NewValue = CheckState.Checked)
+            grpAxis.Enabled = grpOptions.Enabled And chkVisible.Checked
+        End If
     End Sub
 
     Private Sub lstChannel_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstChannel.SelectedIndexChanged
@@ -145,7 +152,7 @@ Public Class dlgStartLog
 
         If lstChannel.GetItemChecked(lstChannel.SelectedIndex) = True Then
             grpOptions.Enabled = True
-            grpAxis.Enabled = True
+            grpAxis.Enabled = chkVisible.Checked
         Else
             grpOptions.Enabled = False
             grpAxis.Enabled = False
@@ -168,7 +175,7 @@ Public Class dlgStartLog
     End Sub
  
     Private Sub cboDataPoints_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboDataPoints.SelectedIndexChanged
-        MaxDataPoints = Val(cboDataPoints.SelectedItem)
+        DataPoints = Val(cboDataPoints.SelectedItem)
         set_time_window()
     End Sub
 
@@ -182,14 +189,14 @@ Public Class dlgStartLog
         Dim d As Integer
         Select Case temp(1)
             Case "Second", "Seconds"
-                Accum = Val(temp(0)) * MaxDataPoints
+                Accum = Val(temp(0)) * DataPoints
                 ' Interval is always kept in seconds, whatever unit was picked.
                 Interval = Val(temp(0))
             Case "Minute", "Minutes"
-                Accum = Val(temp(0)) * MaxDataPoints * 60
+                Accum = Val(temp(0)) * DataPoints * 60
                 Interval = Val(temp(0)) * 60
             Case "Hour", "Hours"
-                Accum = Val(temp(0)) * MaxDataPoints * 60 * 60
+                Accum = Val(temp(0)) * DataPoints * 60 * 60
                 Interval = Val(temp(0)) * 60 * 60
         End Select
         ' Accum is reduced step by step here, so afterwards it holds only the leftover seconds,

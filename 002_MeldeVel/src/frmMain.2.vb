@@ -118,10 +118,22 @@ Partial Public Class frmMain
         tmrXmit.Start()
     End Sub
     ''' <summary>
-    ''' Closing first gives the serial threads up to two seconds to finish, then stops the USB
-    ''' watchers, and only after that asks about unsaved data.
+    ''' Closing first asks about unsaved data, and stays open when the user cancels. It then gives
+    ''' the serial threads up to two seconds to finish and stops the USB watchers.
     ''' </summary>
     Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        If ChangesMade Then
+            Select Case MsgBox("Do you want to save changes to existing data?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.DefaultButton1 Or MsgBoxStyle.Exclamation Or MsgBoxStyle.ApplicationModal)
+                Case Windows.Forms.DialogResult.Yes
+                    mtsSave.PerformClick()
+                    ' A save that was cancelled keeps the window open with its data.
+                    If ChangesMade Then e.Cancel = True
+                Case Windows.Forms.DialogResult.No
+                Case Windows.Forms.DialogResult.Cancel
+                    e.Cancel = True
+            End Select
+            If e.Cancel Then Exit Sub
+        End If
         'allow 2 seconds to close any serial ports
         tmrRsp.Interval = 2000
         tmrRsp.Start()
@@ -143,15 +155,6 @@ Partial Public Class frmMain
         cWatcher.Stop()
         dWatcher.Stop()
 
-        If ChangesMade Then
-            Select Case MsgBox("Do you want to save changes to existing data?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.DefaultButton1 Or MsgBoxStyle.Exclamation Or MsgBoxStyle.ApplicationModal)
-                Case Windows.Forms.DialogResult.Yes
-                    mtsSave.PerformClick()
-                Case Windows.Forms.DialogResult.No
-                Case Windows.Forms.DialogResult.Cancel
-                    e.Cancel = True
-            End Select
-        End If
         ' Units are copied back and settings saved only if startup reached its end, so a
         ' half-finished load never writes settings. The copy keeps any unit changes the user made
         ' on a channel control.
@@ -247,6 +250,7 @@ Partial Public Class frmMain
             Select Case MsgBox("Do you want to save changes to existing data?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.DefaultButton1 Or MsgBoxStyle.Exclamation Or MsgBoxStyle.ApplicationModal)
                 Case Windows.Forms.DialogResult.Yes
                     mtsSave.PerformClick()
+                    If ChangesMade Then Exit Sub
                 Case Windows.Forms.DialogResult.No
                 Case Windows.Forms.DialogResult.Cancel
                     Exit Sub
@@ -265,9 +269,8 @@ Partial Public Class frmMain
             Dim fi As New IO.FileInfo(dlg.FileName)
             My.Settings.DefaultExtension = fi.Extension
 
-            ' The check is case-sensitive, so ".CSV" or any extension without "csv" is read as tab
-            ' separated.
-            If fi.Extension.Contains("csv") Then
+            ' Any extension without "csv", in any case, is read as tab separated.
+            If fi.Extension.ToLower.Contains("csv") Then
                 sDelimiter = ","
             Else
                 sDelimiter = vbTab
@@ -300,7 +303,7 @@ Partial Public Class frmMain
             My.Settings.DefaultExtension = fi.Extension
 
             ' Same rule as Open: any extension not containing "csv" is written tab separated.
-            If fi.Extension.Contains("csv") Then
+            If fi.Extension.ToLower.Contains("csv") Then
                 sDelimiter = ","
             Else
                 sDelimiter = vbTab
@@ -321,6 +324,7 @@ Partial Public Class frmMain
             Select Case MsgBox("Do you want to save changes to existing data?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.DefaultButton1 Or MsgBoxStyle.Exclamation Or MsgBoxStyle.ApplicationModal)
                 Case Windows.Forms.DialogResult.Yes
                     mtsSave.PerformClick()
+                    If ChangesMade Then Exit Sub
                 Case Windows.Forms.DialogResult.No
                 Case Windows.Forms.DialogResult.Cancel
                     Exit Sub
@@ -347,6 +351,7 @@ Partial Public Class frmMain
         Me.Refresh()
         mDialog1 = ExportImage
         mDialog1.ShowDialog()
+        mDialog1.Dispose()
     End Sub
 #End Region
 #Region "Print"

@@ -178,7 +178,7 @@ Partial Public Class frmMain
                         .Values.ValueFormatter = New NNumericValueFormatter("0.0")
                         .BorderStyle.Width = New NLength(2, NGraphicsUnit.Pixel)
                         .BorderStyle.Color = Color.FromArgb(ChartDS(cindex).AmbColor)
-                        .FillStyle = New NColorFillStyle(Color.FromArgb(ChartDS(cindex).ProcColor))
+                        .FillStyle = New NColorFillStyle(Color.FromArgb(ChartDS(cindex).AmbColor))
                         .InteractivityStyle.Cursor.Type = CursorType.Hand
                         ' assign an Id to the new series
                         .Id = iline

@@ -30,15 +30,15 @@ Partial Public Class frmMain
         ' replaced with each series' Y column before filling.
         Dim ColumnArray() As String = ra
         Dim LabelCount, DisplayColCount As Integer
-        Dim ncDS(12) As NDataSeriesCollection
+        Dim ncDS(23) As NDataSeriesCollection
 
         Dim rowValue As Date
         Dim column, i As Integer
         Dim seriescolumnindex As Integer
         MaxChartXLabels = 5
         ' With MaxDataPoints = 1000 and 5 labels, this gives 200 data points between labels and
-        ' ticks.
-        DataPointsBetweenXTicks = CInt(MaxDataPoints / MaxChartXLabels)
+        ' ticks; a file of a few rows gives at least 1.
+        DataPointsBetweenXTicks = Math.Max(1, CInt(MaxDataPoints / MaxChartXLabels))
         DisplayColCount = 6
         With ncChart.Axis(StandardAxis.Bottom).DimensionScale
             .AutoLabels = False
@@ -52,6 +52,7 @@ Partial Public Class frmMain
         ' This returns early only when both conditions hold. An empty table otherwise fails at
         ' Rows(0) below and reports the date-format message.
         If tblData.Rows.Count < 2 And Not ControlsLoaded Then
+            Cursor = Cursors.Default
             Exit Sub
         End If
         ClearChart()
@@ -128,7 +129,7 @@ Partial Public Class frmMain
                         .Values.ValueFormatter = New NNumericValueFormatter("0.0")
                         .BorderStyle.Width = New NLength(2, NGraphicsUnit.Pixel)
                         .BorderStyle.Color = Color.FromArgb(ChartDS(i).AmbColor)
-                        .FillStyle = New NColorFillStyle(Color.FromArgb(ChartDS(i).ProcColor))
+                        .FillStyle = New NColorFillStyle(Color.FromArgb(ChartDS(i).AmbColor))
                         .InteractivityStyle.Cursor.Type = CursorType.Default
                         .Id = seriescolumnindex
                         If ChartDS(i).PlotAmbLeftAxis Then
@@ -169,8 +170,9 @@ Partial Public Class frmMain
             If column = 0 Then
                 XLabelDPCount = 0
             Else
-                ' With 200 points per label, labels fall on rows 0, 199, 399 and so on.
-                XLabelDPCount = (column + 1) Mod DataPointsBetweenXTicks
+                ' With 200 points per label, labels fall on rows 0, 200, 400 and so on, as the axis
+                ' places them.
+                XLabelDPCount = column Mod DataPointsBetweenXTicks
             End If
             LabelCount = ncChart.Axis(StandardAxis.Bottom).Labels.Count
 
@@ -179,8 +181,13 @@ Partial Public Class frmMain
             ' The label count is reread on each row so that no more than DisplayColCount labels
             ' are added.
             If LabelCount < DisplayColCount AndAlso XLabelDPCount = 0 Then
-                ' This read has no Try, so a bad date on a label row throws.
-                rowValue = CDate("#" + tblData.Rows(column).Item(1) + " " + tblData.Rows(column).Item(2) + "#")
+                Try
+                    rowValue = CDate("#" + tblData.Rows(column).Item(1) + " " + tblData.Rows(column).Item(2) + "#")
+                Catch ex As Exception
+                    MsgBox("Error reading from data log table:  Invalid date format.", MsgBoxStyle.Exclamation)
+                    Cursor = Cursors.Default
+                    Exit Sub
+                End Try
                 ncChart.Axis(StandardAxis.Bottom).Labels.Add(rowValue.ToLongTimeString & vbCrLf & rowValue.ToShortDateString)
 
             End If

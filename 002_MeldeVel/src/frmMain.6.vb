@@ -271,8 +271,9 @@ Partial Public Class frmMain
                     Dim sep0 As Char() = {"."}
                     Dim result As String() = rstr.Split(sep, 2)
                     ' Counts digits after the last "." in the first token. For "12.345 psi", the
-                    ' length is 6 and the index of "." is 2, so 6 - 2 - 1 = 3.
-                    Dim endLen As Integer = result(0).Length - result(0).LastIndexOf("."c) - 1
+                    ' length is 6 and the index of "." is 2, so 6 - 2 - 1 = 3. A whole number has
+                    ' none.
+                    Dim endLen As Integer = If(result(0).Contains("."), result(0).Length - result(0).LastIndexOf("."c) - 1, 0)
                     spd.UnitDPlaces = endLen.ToString
                     spd.UnitRange = ary(2).Replace(".", NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
                     If spd.UnitFirmware < "100414" Then
@@ -307,7 +308,7 @@ Partial Public Class frmMain
                     Dim rstr = get_sp_response(spd, 1000, ">").Trim
                     Dim sep0 As Char() = {"."}
                     Dim result As String() = rstr.Split(sep, 2)
-                    Dim endLen As Integer = result(0).Length - result(0).LastIndexOf("."c) - 1
+                    Dim endLen As Integer = If(result(0).Contains("."), result(0).Length - result(0).LastIndexOf("."c) - 1, 0)
                     spd.UnitDPlaces = endLen.ToString
                     spd.UnitRange = ary(2).Replace(".", NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
                     If spd.UnitFirmware < "100414" Then
@@ -337,7 +338,7 @@ Partial Public Class frmMain
                     Dim rstr = get_sp_response(spd, 1000, ">").Trim
                     Dim sep0 As Char() = {"."}
                     Dim result As String() = rstr.Split(sep, 2)
-                    Dim endLen As Integer = result(0).Length - result(0).LastIndexOf("."c) - 1
+                    Dim endLen As Integer = If(result(0).Contains("."), result(0).Length - result(0).LastIndexOf("."c) - 1, 0)
                     spd.UnitDPlaces = endLen.ToString
                     spd.UnitRange = ary(2).Replace(".", NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
                     spd.UnitSensor = "L"
@@ -365,7 +366,7 @@ Partial Public Class frmMain
                     Dim rstr = get_sp_response(spd, 1000, ">").Trim
                     Dim sep0 As Char() = {"."}
                     Dim result As String() = rstr.Split(sep, 2)
-                    Dim endLen As Integer = result(0).Length - result(0).LastIndexOf("."c) - 1
+                    Dim endLen As Integer = If(result(0).Contains("."), result(0).Length - result(0).LastIndexOf("."c) - 1, 0)
                     spd.UnitDPlaces = endLen.ToString
                     spd.UnitRange = ary(2).Replace(".", NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
 
@@ -401,7 +402,7 @@ Partial Public Class frmMain
                     Dim rstr = get_sp_response(spd, 1000, ">").Trim
                     Dim sep0 As Char() = {"."}
                     Dim result As String() = rstr.Split(sep, 2)
-                    Dim endLen As Integer = result(0).Length - result(0).LastIndexOf("."c) - 1
+                    Dim endLen As Integer = If(result(0).Contains("."), result(0).Length - result(0).LastIndexOf("."c) - 1, 0)
                     spd.UnitDPlaces = endLen.ToString
                     spd.UnitRange = ary(2).Replace(".", NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
                     If spd.UnitFirmware < "100414" Then
@@ -442,8 +443,8 @@ Partial Public Class frmMain
 
    
     ''' <summary>
-    ''' Returns the text between the first "=" and the first "&gt;" of the reply, trimmed. Returns
-    ''' "" if the reply has no "=". The "&gt;" must follow the "=".
+    ''' Returns the text between the first "=" and the first "&gt;" after it, trimmed, or to the
+    ''' end of the reply when no prompt follows. Returns "" if the reply has no "=".
     ''' </summary>
     Private Function get_unit_param(ByVal spd As SerialPortData, ByVal Param As String) As String
 
@@ -452,7 +453,8 @@ Partial Public Class frmMain
         If rsp.Contains("=") = False Then Return ""
 
         Dim sIndex As Integer = rsp.IndexOf("=") + 1
-        Dim eIndex As Integer = rsp.IndexOf(">") - sIndex
+        Dim eIndex As Integer = rsp.IndexOf(">", sIndex) - sIndex
+        If eIndex < 0 Then eIndex = rsp.Length - sIndex
         Return rsp.Substring(sIndex, eIndex).Trim
 
     End Function
@@ -586,7 +588,7 @@ Partial Public Class frmMain
         ' Sleep(0) yields the rest of this thread's time slice.
         System.Threading.Thread.Sleep(0)
         SpThreadOpen = False
-        SPHits += 1
+        Threading.Interlocked.Increment(SPHits)
 
     End Sub
 

@@ -88,7 +88,8 @@ Module modRegistry
         If String.IsNullOrEmpty(saved) Then Exit Sub
 
         Using xml As XmlReader = XmlReader.Create(New StringReader(saved))
-            Do While xml.Read
+            xml.ReadStartElement()  'Settings
+            Do Until xml.EOF
                 If xml.NodeType = XmlNodeType.Element Then
                     ' Each routine that reads a subtree leaves the reader on that element's end,
                     ' so the loop goes on with the next sibling.
@@ -111,15 +112,19 @@ Module modRegistry
                             MaxDataPoints = xml.ReadElementContentAsInt
                         Case "LogTermination"
                             LogTermination = xml.ReadElementContentAsInt
+                        Case Else
+                            xml.Skip()
                     End Select
+                Else
+                    xml.Read()
                 End If
             Loop
         End Using
     End Sub
 
     ''' <summary>
-    ''' Saves TD, ChartDS, both axes, the colour code and the log settings. The XML is indented:
-    ''' the record readers step over the whitespace that follows each element they read.
+    ''' Saves TD, ChartDS, both axes, the colour code and the log settings. The XML is indented;
+    ''' the readers take it with or without whitespace between elements.
     ''' </summary>
     Public Sub PutSettings()
         Dim sb As New StringBuilder

@@ -92,6 +92,8 @@ Public Class ExportGraph
             ChartObject.ImageExporter.RenderToBitmap(b, False)
             b.Save(FileDialog.FileName, ff)
         End If
+        b.Dispose()
+        FileDialog.Dispose()
     End Sub
 
 

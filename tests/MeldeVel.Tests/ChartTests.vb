@@ -51,6 +51,16 @@ Public Class ChartTests
     <Fact>
     Public Sub RecordingAddsRowsAndPointsAndEndsOrScrollsAtTheLimit()
         FormHost.OnOwnForm(Sub(f)
+                               ' Cancel leaves the point count as it was
+                               Dim points As Integer = MaxDataPoints
+                               FormHost.WhenShown(Of dlgStartLog)(Sub(d)
+                                                                      d.cboDataPoints.SelectedItem = "32000"
+                                                                      d.Cancel_Button.PerformClick()
+                                                                  End Sub)
+                               f.ChangesMade = False
+                               f.mtsStartDataLog.PerformClick()
+                               Assert.Equal(points, MaxDataPoints)
+
                                StartRecording(f, "1000", True)
                                Tick(f, 3)
                                ' 1-P, 1-A and 2-P, each with a point per row
@@ -113,6 +123,34 @@ Public Class ChartTests
                                    Next
                                Next
                                Assert.Contains("2-P = Room", f.txtLogLegend.Text)
+                           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OpenShowsAFewRowsOfEveryChannelWithItsAmbient()
+        FormHost.OnOwnForm(Sub(f)
+                               Dim saved() As ChartDataSource = CType(ChartDS.Clone, ChartDataSource())
+                               Dim file As String = IO.Path.GetTempFileName()
+                               Dim lines As New List(Of String) From {"Interval:,1,Seconds", "DataPoint,Date,Time"}
+                               For c As Integer = 1 To 24
+                                   lines(1) &= ",C" & c
+                               Next
+                               For r As Integer = 0 To 2
+                                   lines.Add(String.Format("{0},{1:d},{1:T}", r, Now.AddSeconds(r)) & String.Concat(Enumerable.Repeat(",20.5", 24)))
+                               Next
+                               IO.File.WriteAllLines(file, lines)
+                               Try
+                                   For i As Integer = 0 To 11
+                                       ChartDS(i).Enabled = True
+                                       ChartDS(i).IncludeAmbient = True
+                                   Next
+                                   CallPrivate(f, "CSV2DataTable", file, ",")
+                                   Assert.Equal(24, f.ncChart.Series.Count)
+                                   Assert.Equal(3, f.ncLine(23).Values.Count)
+                               Finally
+                                   Array.Copy(saved, ChartDS, 12)
+                                   IO.File.Delete(file)
+                               End Try
                            End Sub)
     End Sub
 

@@ -250,6 +250,36 @@ Public Class DeviceTests
                       End Sub)
     End Sub
 
+    Private Declare Function posix_openpt Lib "libc" (ByVal flags As Integer) As Integer
+    Private Declare Function grantpt Lib "libc" (ByVal fd As Integer) As Integer
+    Private Declare Function unlockpt Lib "libc" (ByVal fd As Integer) As Integer
+    Private Declare Function ptsname Lib "libc" (ByVal fd As Integer) As IntPtr
+
+    <Fact>
+    Public Sub AParameterReplyAfterAnotherOrWithoutItsPromptGivesItsValue()
+        ' A port on a terminal whose other side this test answers from
+        Dim master As Integer = posix_openpt(&H102) ' O_RDWR | O_NOCTTY
+        grantpt(master)
+        unlockpt(master)
+        Dim spd As New SerialPortData With {.SP = New IO.Ports.SerialPort(Runtime.InteropServices.Marshal.PtrToStringAnsi(ptsname(master)))}
+        spd.SP.Open()
+        Dim answer As New Mono.Unix.UnixStream(master)
+        Try
+            FormHost.OnUi(Sub()
+                              Dim f As frmMain = FormHost.MainForm()
+                              For Each reply As String In {"72.5" & vbCr & ">IFILTER = 3" & vbCr & ">", "IFILTER = 3"}
+                                  Dim bytes() As Byte = Text.Encoding.ASCII.GetBytes(reply)
+                                  answer.Write(bytes, 0, bytes.Length)
+                                  Thread.Sleep(100)
+                                  Assert.Equal("3", CallPrivate(f, "get_unit_param", spd, "IFILTER"))
+                              Next
+                          End Sub)
+        Finally
+            spd.SP.Close()
+            answer.Close()
+        End Try
+    End Sub
+
     ' True while this process holds the terminal open
     Private Shared Function HeldOpen(ByVal terminal As String) As Boolean
         For Each fd As String In Directory.GetFiles("/proc/self/fd")

@@ -20,27 +20,38 @@ Public Class ProgramTests
             LeftAxis.Min = -40
             LeftAxis.Max = 400
             LeftAxis.Title = "Oven"
+            LogInterval = 5
             PutSettings()
-            TD(3) = New TcData
-            ChartDS(4) = New ChartDataSource
-            LeftAxis = New AxisData
+            ' As saved, indented, then as written without whitespace between elements
+            For Each compact As Boolean In {False, True}
+                If compact Then
+                    Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\ZENTATOR Central\MeldeVel", True)
+                        key.SetValue("Settings", Xml.Linq.XDocument.Parse(CStr(key.GetValue("Settings"))).ToString(Xml.Linq.SaveOptions.DisableFormatting))
+                    End Using
+                End If
+                TD(3) = New TcData
+                ChartDS(4) = New ChartDataSource
+                LeftAxis = New AxisData
 
-            GetSettings()
+                GetSettings()
 
-            Assert.Equal("S123", TD(3).Serial)
-            Assert.Equal("Oven zone", TD(3).Description)
-            Assert.True(TD(3).Alarm.Hi.Enable)
-            Assert.Equal(350.5D, TD(3).Alarm.Hi.Value)
-            Assert.Equal(-1.5D, TD(3).Offset.ProcValue)
-            Assert.Equal(Color.Teal.ToArgb, ChartDS(4).ProcColor)
-            Assert.True(ChartDS(4).IncludeAmbient)
-            Assert.Equal(-40, LeftAxis.Min)
-            Assert.Equal(400, LeftAxis.Max)
-            Assert.Equal("Oven", LeftAxis.Title)
+                Assert.Equal("S123", TD(3).Serial)
+                Assert.Equal("Oven zone", TD(3).Description)
+                Assert.True(TD(3).Alarm.Hi.Enable)
+                Assert.Equal(350.5D, TD(3).Alarm.Hi.Value)
+                Assert.Equal(-1.5D, TD(3).Offset.ProcValue)
+                Assert.Equal(Color.Teal.ToArgb, ChartDS(4).ProcColor)
+                Assert.True(ChartDS(4).IncludeAmbient)
+                Assert.Equal(-40, LeftAxis.Min)
+                Assert.Equal(400, LeftAxis.Max)
+                Assert.Equal("Oven", LeftAxis.Title)
+                Assert.Equal(5, LogInterval)
+            Next
         Finally
             TD(3) = savedTD
             ChartDS(4) = savedDS
             LeftAxis = savedAxis
+            LogInterval = 1
             PutSettings()
         End Try
     End Sub
@@ -51,9 +62,20 @@ Public Class ProgramTests
                           Dim f As frmMain = FormHost.MainForm()
                           Dim saved As AxisData = LeftAxis
                           Dim dialog As dlgConfigureChart = MeldeVel.My.MyProject.Forms.dlgConfigureChart
+                          Dim failure As Exception = Nothing, stayed As Boolean, kept As Integer
                           Dim enter As EventHandler = Sub(s, e)
-                                                          dialog.txtLeftAxisMin.Text = "-20"
+                                                          ' An emptied box keeps the dialog open with nothing stored
                                                           dialog.txtLeftAxisMax.Text = "150"
+                                                          dialog.txtRightAxisMax.Text = ""
+                                                          Try
+                                                              dialog.OK_Button.PerformClick()
+                                                          Catch ex As Exception
+                                                              failure = ex
+                                                          End Try
+                                                          stayed = dialog.Visible
+                                                          kept = LeftAxis.Max
+                                                          dialog.txtRightAxisMax.Text = RightAxis.Max.ToString
+                                                          dialog.txtLeftAxisMin.Text = "-20"
                                                           dialog.txtLeftAxisTitle.Text = "Kiln"
                                                           dialog.OK_Button.PerformClick()
                                                       End Sub
@@ -61,6 +83,9 @@ Public Class ProgramTests
                           Try
                               f.TabControl1.SelectedIndex = 1
                               f.Button1.PerformClick()
+                              Assert.Null(failure)
+                              Assert.True(stayed)
+                              Assert.Equal(saved.Max, kept)
                               Dim axis = f.ncChart.Axis(Nevron.Chart.StandardAxis.PrimaryY)
                               Assert.Equal(-20.0, axis.Min)
                               Assert.Equal(150.0, axis.Max)
@@ -146,6 +171,19 @@ Public Class ProgramTests
                                For Each item As ToolStripItem In units.ContextMenuStrip.Items
                                    If item.Text = "°C" Then item.PerformClick()
                                Next
+                               ' Unsaved data: Cancel, or Yes and then Cancel in the save dialog, keeps the window working
+                               f.ChangesMade = True
+                               FormHost.WhenShown(Of Form)(Sub(d) CType(d.CancelButton, Button).PerformClick(), "MeldeVel")
+                               f.Close()
+                               FormHost.WhenShown(Of Form)(Sub(d)
+                                                               FormHost.WhenShown(Of Form)(Sub(s) CType(s.CancelButton, Button).PerformClick(), "Save As")
+                                                               CType(d.AcceptButton, Button).PerformClick()
+                                                           End Sub, "MeldeVel")
+                               f.Close()
+                               Assert.True(f.Visible)
+                               Assert.True(f.SpEventsOk)
+                               Assert.True(f.ControlsLoaded)
+                               f.ChangesMade = False
                                f.Close()
                                TD(3).ProcUnits = ""
                                GetSettings()

@@ -32,10 +32,14 @@ Public Class UpdatesTests
 
     <Fact>
     Public Sub ReportsANewerVersionAndShowsTheDownloadButton()
-        Check(File.ReadAllText(FeedStub), Sub(form)
-                                              Assert.Equal("New version available: 1.2.0.0", form._uxStatus.Text)
-                                              Assert.True(form._uxDownloadButton.Visible)
-                                          End Sub)
+        ' The feed as served, then written without whitespace, its one item right after the link
+        Dim compact As String = Text.RegularExpressions.Regex.Replace(File.ReadAllText(FeedStub), ">\s+<", "><").Replace("<item><title>1.0.0.0</title></item>", "")
+        For Each feed As String In {File.ReadAllText(FeedStub), compact}
+            Check(feed, Sub(form)
+                            Assert.Equal("New version available: 1.2.0.0", form._uxStatus.Text)
+                            Assert.True(form._uxDownloadButton.Visible)
+                        End Sub)
+        Next
     End Sub
 
     <Fact>
