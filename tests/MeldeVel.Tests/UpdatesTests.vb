@@ -45,7 +45,7 @@ Public Class UpdatesTests
     <Fact>
     Public Sub ReportsTheLatestVersionWhenTheFeedHoldsTheProgramsOwn()
         Dim own As String = GetType(UpdatesForm).Assembly.GetName.Version.ToString
-        ' Indented like the real feed: the reader steps over the whitespace after each element
+        ' Indented like the real feed
         Check(File.ReadAllText(FeedStub).Replace("1.2.0.0", own), _
               Sub(form)
                   Assert.Equal("This is the latest version.", form._uxStatus.Text)
