@@ -13,7 +13,7 @@ mono "$sensor" UTCUSB1 TC1001 & pids=$!
 mono "$sensor" RHUSB1 RH2002 & pids="$pids $!"
 trap 'kill $pids 2> /dev/null' EXIT
 sleep 2
-cd "$root/002_MeldeVel/src/bin/Debug/net48"
+cd "$root/src/MeldeVel/bin/Debug/net48"
 run="mono"
 [ -n "$DISPLAY" ] || run="xvfb-run -a mono"
 LD_PRELOAD="$root/stubs/ptyshim/ptyshim.so" $run "$root/stubs/Launcher/bin/Debug/net48/Launcher.exe" MeldeVel.exe

@@ -1,5 +1,5 @@
 // Stand-in for the Nevron chart library, written only from this project's callers
-// (003_SollaTralib/src/ExportGraph.vb and 002_MeldeVel/src/frmMain*.vb), not from the maker's API.
+// (src/SollaTra.lib/ExportGraph.vb and src/MeldeVel/frmMain*.vb), not from the maker's API.
 // This file: sizes, lengths, fills, image formats and the value formatter.
 using System.Drawing;
 using System.Drawing.Imaging;

@@ -1,5 +1,5 @@
 // Stand-in for the Nevron chart library, written only from this project's callers
-// (003_SollaTralib/src/ExportGraph.vb and 002_MeldeVel/src/frmMain*.vb), not from the maker's API.
+// (src/SollaTra.lib/ExportGraph.vb and src/MeldeVel/frmMain*.vb), not from the maker's API.
 // This file: the chart control and its image exporter.
 using System.Drawing;
 using System.IO;
