@@ -27,11 +27,11 @@ Partial Class dlgLines
         Me.Label1 = New System.Windows.Forms.Label
         Me.ColorDialog1 = New System.Windows.Forms.ColorDialog
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.grpOptions = New System.Windows.Forms.GroupBox
         Me.chkAmb = New System.Windows.Forms.CheckBox
         Me.lblChannel = New System.Windows.Forms.Label
         Me.chkVisible = New System.Windows.Forms.CheckBox
-        Me.GroupBox4 = New System.Windows.Forms.GroupBox
+        Me.grpColor = New System.Windows.Forms.GroupBox
         Me.Label8 = New System.Windows.Forms.Label
         Me.txtColor = New System.Windows.Forms.TextBox
         Me.btnProcColor = New System.Windows.Forms.Button
@@ -40,8 +40,8 @@ Partial Class dlgLines
         Me.btnAmbColor = New System.Windows.Forms.Button
         Me.lstChannel = New System.Windows.Forms.ListBox
         Me.TableLayoutPanel1.SuspendLayout()
-        Me.GroupBox1.SuspendLayout()
-        Me.GroupBox4.SuspendLayout()
+        Me.grpOptions.SuspendLayout()
+        Me.grpColor.SuspendLayout()
         Me.SuspendLayout()
         '
         'TableLayoutPanel1
@@ -88,17 +88,17 @@ Partial Class dlgLines
         Me.Label1.Text = "Select Lines to Modify:"
         Me.ToolTip1.SetToolTip(Me.Label1, "Click on an item to select it.  Click again to check" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "or uncheck it.  Only checked channels will be" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "visible on the chart." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10))
         '
-        'GroupBox1
+        'grpOptions
         '
-        Me.GroupBox1.Controls.Add(Me.chkAmb)
-        Me.GroupBox1.Controls.Add(Me.lblChannel)
-        Me.GroupBox1.Controls.Add(Me.chkVisible)
-        Me.GroupBox1.Location = New System.Drawing.Point(165, 105)
-        Me.GroupBox1.Name = "GroupBox1"
-        Me.GroupBox1.Size = New System.Drawing.Size(255, 117)
-        Me.GroupBox1.TabIndex = 10
-        Me.GroupBox1.TabStop = False
-        Me.GroupBox1.Text = "Options"
+        Me.grpOptions.Controls.Add(Me.chkAmb)
+        Me.grpOptions.Controls.Add(Me.lblChannel)
+        Me.grpOptions.Controls.Add(Me.chkVisible)
+        Me.grpOptions.Location = New System.Drawing.Point(165, 105)
+        Me.grpOptions.Name = "grpOptions"
+        Me.grpOptions.Size = New System.Drawing.Size(255, 117)
+        Me.grpOptions.TabIndex = 10
+        Me.grpOptions.TabStop = False
+        Me.grpOptions.Text = "Options"
         '
         'chkAmb
         '
@@ -129,20 +129,20 @@ Partial Class dlgLines
         Me.chkVisible.Text = "Visible on Chart"
         Me.chkVisible.UseVisualStyleBackColor = True
         '
-        'GroupBox4
+        'grpColor
         '
-        Me.GroupBox4.Controls.Add(Me.Label8)
-        Me.GroupBox4.Controls.Add(Me.txtColor)
-        Me.GroupBox4.Controls.Add(Me.btnProcColor)
-        Me.GroupBox4.Controls.Add(Me.Label10)
-        Me.GroupBox4.Controls.Add(Me.txtAmb)
-        Me.GroupBox4.Controls.Add(Me.btnAmbColor)
-        Me.GroupBox4.Location = New System.Drawing.Point(165, 34)
-        Me.GroupBox4.Name = "GroupBox4"
-        Me.GroupBox4.Size = New System.Drawing.Size(255, 65)
-        Me.GroupBox4.TabIndex = 13
-        Me.GroupBox4.TabStop = False
-        Me.GroupBox4.Text = "Line Color"
+        Me.grpColor.Controls.Add(Me.Label8)
+        Me.grpColor.Controls.Add(Me.txtColor)
+        Me.grpColor.Controls.Add(Me.btnProcColor)
+        Me.grpColor.Controls.Add(Me.Label10)
+        Me.grpColor.Controls.Add(Me.txtAmb)
+        Me.grpColor.Controls.Add(Me.btnAmbColor)
+        Me.grpColor.Location = New System.Drawing.Point(165, 34)
+        Me.grpColor.Name = "grpColor"
+        Me.grpColor.Size = New System.Drawing.Size(255, 65)
+        Me.grpColor.TabIndex = 13
+        Me.grpColor.TabStop = False
+        Me.grpColor.Text = "Line Color"
         '
         'Label8
         '
@@ -213,8 +213,8 @@ Partial Class dlgLines
         Me.CancelButton = Me.Cancel_Button
         Me.ClientSize = New System.Drawing.Size(435, 295)
         Me.Controls.Add(Me.lstChannel)
-        Me.Controls.Add(Me.GroupBox4)
-        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.grpColor)
+        Me.Controls.Add(Me.grpOptions)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.TableLayoutPanel1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
@@ -226,10 +226,10 @@ Partial Class dlgLines
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Chart Line Options"
         Me.TableLayoutPanel1.ResumeLayout(False)
-        Me.GroupBox1.ResumeLayout(False)
-        Me.GroupBox1.PerformLayout()
-        Me.GroupBox4.ResumeLayout(False)
-        Me.GroupBox4.PerformLayout()
+        Me.grpOptions.ResumeLayout(False)
+        Me.grpOptions.PerformLayout()
+        Me.grpColor.ResumeLayout(False)
+        Me.grpColor.PerformLayout()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
@@ -240,11 +240,11 @@ Partial Class dlgLines
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents grpOptions As System.Windows.Forms.GroupBox
     Friend WithEvents chkAmb As System.Windows.Forms.CheckBox
     Friend WithEvents lblChannel As System.Windows.Forms.Label
     Friend WithEvents chkVisible As System.Windows.Forms.CheckBox
-    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents grpColor As System.Windows.Forms.GroupBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents txtColor As System.Windows.Forms.TextBox
     Friend WithEvents btnProcColor As System.Windows.Forms.Button

@@ -120,14 +120,14 @@ Public Class dlgLines
 
         i = lstChannel.SelectedIndex
         ChannelVisible(i) = chkVisible.Checked
-        GroupBox4.Enabled = chkVisible.Checked
+        grpColor.Enabled = chkVisible.Checked
     End Sub
 
-    Private Sub GroupBox1_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupBox1.EnabledChanged
-        If GroupBox1.Enabled Then
-            GroupBox4.Enabled = chkVisible.Checked
+    Private Sub grpOptions_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grpOptions.EnabledChanged
+        If grpOptions.Enabled Then
+            grpColor.Enabled = chkVisible.Checked
         Else
-            GroupBox4.Enabled = False
+            grpColor.Enabled = False
         End If
     End Sub
 End Class

@@ -36,8 +36,8 @@ Partial Class dlgStartLog
         Me.Label2 = New System.Windows.Forms.Label
         Me.cboInterval = New System.Windows.Forms.ComboBox
         Me.GroupBox3 = New System.Windows.Forms.GroupBox
-        Me.btnContinue = New System.Windows.Forms.RadioButton
-        Me.btnStop = New System.Windows.Forms.RadioButton
+        Me.rbContinue = New System.Windows.Forms.RadioButton
+        Me.rbStop = New System.Windows.Forms.RadioButton
         Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel
         Me.lblSeconds = New System.Windows.Forms.Label
         Me.lblMinutes = New System.Windows.Forms.Label
@@ -219,8 +219,8 @@ Partial Class dlgStartLog
         '
         'GroupBox3
         '
-        Me.GroupBox3.Controls.Add(Me.btnContinue)
-        Me.GroupBox3.Controls.Add(Me.btnStop)
+        Me.GroupBox3.Controls.Add(Me.rbContinue)
+        Me.GroupBox3.Controls.Add(Me.rbStop)
         Me.GroupBox3.Controls.Add(Me.TableLayoutPanel2)
         Me.GroupBox3.Location = New System.Drawing.Point(230, 107)
         Me.GroupBox3.Name = "GroupBox3"
@@ -229,31 +229,31 @@ Partial Class dlgStartLog
         Me.GroupBox3.TabStop = False
         Me.GroupBox3.Text = "Total Logging/Plotting Time Period"
         '
-        'btnContinue
+        'rbContinue
         '
-        Me.btnContinue.AutoSize = True
-        Me.btnContinue.Location = New System.Drawing.Point(9, 116)
-        Me.btnContinue.Name = "btnContinue"
-        Me.btnContinue.Size = New System.Drawing.Size(150, 17)
-        Me.btnContinue.TabIndex = 9
-        Me.btnContinue.Text = "Continuous Real Time Plot"
-        Me.ToolTip1.SetToolTip(Me.btnContinue, "Session continues after 'Total Data Points', but shifts " & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "out the oldest data point for ea" & _
+        Me.rbContinue.AutoSize = True
+        Me.rbContinue.Location = New System.Drawing.Point(9, 116)
+        Me.rbContinue.Name = "rbContinue"
+        Me.rbContinue.Size = New System.Drawing.Size(150, 17)
+        Me.rbContinue.TabIndex = 9
+        Me.rbContinue.Text = "Continuous Real Time Plot"
+        Me.ToolTip1.SetToolTip(Me.rbContinue, "Session continues after 'Total Data Points', but shifts " & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "out the oldest data point for ea" & _
                 "ch new point added" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "in a scrolling time window fassion.")
-        Me.btnContinue.UseVisualStyleBackColor = True
+        Me.rbContinue.UseVisualStyleBackColor = True
         '
-        'btnStop
+        'rbStop
         '
-        Me.btnStop.AutoSize = True
-        Me.btnStop.Checked = True
-        Me.btnStop.Location = New System.Drawing.Point(9, 94)
-        Me.btnStop.Name = "btnStop"
-        Me.btnStop.Size = New System.Drawing.Size(168, 17)
-        Me.btnStop.TabIndex = 8
-        Me.btnStop.TabStop = True
-        Me.btnStop.Text = "Stop After Period Has Elapsed"
-        Me.ToolTip1.SetToolTip(Me.btnStop, "Session ends after 'Total Data Points' have" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "been taken.  This corresponds to the total" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "logging/plotting ti" & _
+        Me.rbStop.AutoSize = True
+        Me.rbStop.Checked = True
+        Me.rbStop.Location = New System.Drawing.Point(9, 94)
+        Me.rbStop.Name = "rbStop"
+        Me.rbStop.Size = New System.Drawing.Size(168, 17)
+        Me.rbStop.TabIndex = 8
+        Me.rbStop.TabStop = True
+        Me.rbStop.Text = "Stop After Period Has Elapsed"
+        Me.ToolTip1.SetToolTip(Me.rbStop, "Session ends after 'Total Data Points' have" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "been taken.  This corresponds to the total" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "logging/plotting ti" & _
                 "me period shown above.")
-        Me.btnStop.UseVisualStyleBackColor = True
+        Me.rbStop.UseVisualStyleBackColor = True
         '
         'TableLayoutPanel2
         '
@@ -579,8 +579,8 @@ Partial Class dlgStartLog
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents btnContinue As System.Windows.Forms.RadioButton
-    Friend WithEvents btnStop As System.Windows.Forms.RadioButton
+    Friend WithEvents rbContinue As System.Windows.Forms.RadioButton
+    Friend WithEvents rbStop As System.Windows.Forms.RadioButton
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents cboDataPoints As System.Windows.Forms.ComboBox

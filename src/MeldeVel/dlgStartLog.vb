@@ -32,7 +32,7 @@ Public Class dlgStartLog
             ChartDS(i).PlotProcLeftAxis = PlotProcLeftAxis(i)
             ChartDS(i).PlotAmbLeftAxis = PlotAmbLeftAxis(i)
         Next
-        If btnStop.Checked = True Then
+        If rbStop.Checked = True Then
             ' 0 means stop after the period, 1 means keep scrolling.
             LogTermination = 0
         Else
@@ -79,9 +79,9 @@ Public Class dlgStartLog
             OK_Button.Enabled = False
         End If
         If LogTermination = 0 Then
-            btnStop.Checked = True
+            rbStop.Checked = True
         Else
-            btnContinue.Checked = True
+            rbContinue.Checked = True
         End If
         cboDataPoints.SelectedItem = MaxDataPoints.ToString
         ' A saved point count that is not in the list falls back to the first entry.
@@ -216,7 +216,7 @@ Public Class dlgStartLog
     ''' <summary>
     ''' The color group follows chkVisible only while the options group is enabled.
     ''' </summary>
-    Private Sub GroupBox1_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grpOptions.EnabledChanged
+    Private Sub grpOptions_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grpOptions.EnabledChanged
         If grpOptions.Enabled Then
             grpColor.Enabled = chkVisible.Checked
         Else

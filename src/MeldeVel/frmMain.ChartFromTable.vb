@@ -1,4 +1,4 @@
-#Region "IMports"
+#Region "Imports"
 Imports Microsoft.Win32
 Imports System.Management
 Imports ZENTATOR_Control

@@ -115,7 +115,7 @@ Partial Class frmMain
         Me.TLPChart = New System.Windows.Forms.TableLayoutPanel()
         Me.Panel4 = New System.Windows.Forms.Panel()
         Me.Panel5 = New System.Windows.Forms.Panel()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.btnChartAxes = New System.Windows.Forms.Button()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.lblCLegend = New System.Windows.Forms.Label()
         Me.txtCLegend = New System.Windows.Forms.TextBox()
@@ -885,7 +885,7 @@ Partial Class frmMain
         'Panel5
         '
         Me.Panel5.BackColor = System.Drawing.SystemColors.Control
-        Me.Panel5.Controls.Add(Me.Button1)
+        Me.Panel5.Controls.Add(Me.btnChartAxes)
         Me.Panel5.Controls.Add(Me.Panel1)
         Me.Panel5.Controls.Add(Me.btnChartClear)
         Me.Panel5.Controls.Add(Me.btnChartSS)
@@ -895,14 +895,14 @@ Partial Class frmMain
         Me.Panel5.Size = New System.Drawing.Size(820, 94)
         Me.Panel5.TabIndex = 2
         '
-        'Button1
+        'btnChartAxes
         '
-        Me.Button1.Location = New System.Drawing.Point(190, 69)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(97, 22)
-        Me.Button1.TabIndex = 46
-        Me.Button1.Text = "Configure Axes"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnChartAxes.Location = New System.Drawing.Point(190, 69)
+        Me.btnChartAxes.Name = "btnChartAxes"
+        Me.btnChartAxes.Size = New System.Drawing.Size(97, 22)
+        Me.btnChartAxes.TabIndex = 46
+        Me.btnChartAxes.Text = "Configure Axes"
+        Me.btnChartAxes.UseVisualStyleBackColor = True
         '
         'Panel1
         '

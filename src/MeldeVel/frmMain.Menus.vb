@@ -219,7 +219,7 @@ Partial Public Class frmMain
     Private Sub tmrDTO_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrDTO.Tick
         lblStatus.Text = Format(Now, "MM/dd HH:mm:ss")
     End Sub
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChartAxes.Click
         If dlgConfigureChart.ShowDialog = Windows.Forms.DialogResult.OK Then
             Call SetLeftAxisLimits(LeftAxis.Min, LeftAxis.Max)
             Call SetRightAxisLimits(RightAxis.Min, RightAxis.Max)

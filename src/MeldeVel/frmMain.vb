@@ -68,7 +68,7 @@ Partial Public Class frmMain
     Friend WithEvents txtLogLegend As System.Windows.Forms.TextBox
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Panel9 As System.Windows.Forms.Panel
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnChartAxes As System.Windows.Forms.Button
     Friend WithEvents CheckForUpdatesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
 #End Region

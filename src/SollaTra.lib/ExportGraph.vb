@@ -146,7 +146,7 @@ Public Class ExportGraph
 
     End Sub
 
-    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ExportGraph_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         LoadInfo()
 

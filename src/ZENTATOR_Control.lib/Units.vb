@@ -136,7 +136,7 @@ Public NotInheritable Class Units
         If toUnits Is PSI Then
             result = value * 1.0
             Return True
-        ElseIf toUnits Is inH20 Then
+        ElseIf toUnits Is inH2O Then
             result = value * 27.681
             Return True
         ElseIf toUnits Is inHg Then
@@ -170,13 +170,13 @@ Public NotInheritable Class Units
 
         Return False
     End Function
-    Private Shared Function inH20Conversions(ByVal value As Double, _
+    Private Shared Function inH2OConversions(ByVal value As Double, _
                                              ByVal toUnits As Units, _
                                              ByRef result As Double) As Boolean
         If toUnits Is PSI Then
             result = value * 0.036126
             Return True
-        ElseIf toUnits Is inH20 Then
+        ElseIf toUnits Is inH2O Then
             result = value * 1.0
             Return True
         ElseIf toUnits Is inHg Then
@@ -214,7 +214,7 @@ Public NotInheritable Class Units
         If toUnits Is PSI Then
             result = value * 0.48977
             Return True
-        ElseIf toUnits Is inH20 Then
+        ElseIf toUnits Is inH2O Then
             result = value * 13.557
             Return True
         ElseIf toUnits Is inHg Then
@@ -251,7 +251,7 @@ Public NotInheritable Class Units
         If toUnits Is PSI Then
             result = value * 0.014504
             Return True
-        ElseIf toUnits Is inH20 Then
+        ElseIf toUnits Is inH2O Then
             result = value * 0.40147
             Return True
         ElseIf toUnits Is inHg Then
@@ -293,7 +293,7 @@ Public NotInheritable Class Units
         If toUnits Is PSI Then
             result = value * 14.504
             Return True
-        ElseIf toUnits Is inH20 Then
+        ElseIf toUnits Is inH2O Then
             result = value * 401.47
             Return True
         ElseIf toUnits Is inHg Then
@@ -330,7 +330,7 @@ Public NotInheritable Class Units
         If toUnits Is PSI Then
             result = value * 0.014504
             Return True
-        ElseIf toUnits Is inH20 Then
+        ElseIf toUnits Is inH2O Then
             result = value * 0.40147
             Return True
         ElseIf toUnits Is inHg Then
@@ -367,7 +367,7 @@ Public NotInheritable Class Units
         If toUnits Is PSI Then
             result = value * 0.019337
             Return True
-        ElseIf toUnits Is inH20 Then
+        ElseIf toUnits Is inH2O Then
             result = value * 0.535255
             Return True
         ElseIf toUnits Is inHg Then
@@ -404,7 +404,7 @@ Public NotInheritable Class Units
         If toUnits Is PSI Then
             result = value * 0.433515
             Return True
-        ElseIf toUnits Is inH20 Then
+        ElseIf toUnits Is inH2O Then
             ' One foot of water equals twelve inches of water, so 2 ft-H2O gives 24 in-H2O.
             result = value * 12.0
             Return True
@@ -442,7 +442,7 @@ Public NotInheritable Class Units
         If toUnits Is PSI Then
             result = value * 0.019337
             Return True
-        ElseIf toUnits Is inH20 Then
+        ElseIf toUnits Is inH2O Then
             result = value * 0.535255
             Return True
         ElseIf toUnits Is inHg Then
@@ -479,7 +479,7 @@ Public NotInheritable Class Units
         If toUnits Is PSI Then
             result = value * 0.14504
             Return True
-        ElseIf toUnits Is inH20 Then
+        ElseIf toUnits Is inH2O Then
             result = value * 4.0148
             Return True
         ElseIf toUnits Is inHg Then
@@ -545,7 +545,7 @@ Public NotInheritable Class Units
     ''' unit, or that pair silently returns the input unchanged.
     ''' </summary>
     Public Shared PSI As New Units("PSI", New ConvertToDelegate(AddressOf PSIConversions))
-    Public Shared inH20 As New Units("in-H2O", New ConvertToDelegate(AddressOf inH20Conversions))
+    Public Shared inH2O As New Units("in-H2O", New ConvertToDelegate(AddressOf inH2OConversions))
     Public Shared inHg As New Units("in-Hg", New ConvertToDelegate(AddressOf inHgConversions))
     Public Shared hPa As New Units("hPa", New ConvertToDelegate(AddressOf hPaConversions))
     Public Shared bar As New Units("bar", New ConvertToDelegate(AddressOf barConversions))

@@ -44,7 +44,7 @@ Public Class ZENTATOR_Control
     ''' </summary>
     Private Shared ReadOnly UnitFamilies()() As Units = { _
         New Units() {Units.Fahrenheit, Units.Celsius}, _
-        New Units() {Units.PSI, Units.inH20, Units.inHg, Units.hPa, Units.bar, _
+        New Units() {Units.PSI, Units.inH2O, Units.inHg, Units.hPa, Units.bar, _
                      Units.mb, Units.torr, Units.ftH2O, Units.mmHg, Units.kPa}, _
         New Units() {Units.Humidity}}
 

@@ -29,8 +29,8 @@ Public Class ChartTests
                                                d.chkAmb.Checked = True
                                                d.cboInterval.SelectedItem = "1 Hour"
                                                d.cboDataPoints.SelectedItem = points
-                                               d.btnStop.Checked = stopAtEnd
-                                               d.btnContinue.Checked = Not stopAtEnd
+                                               d.rbStop.Checked = stopAtEnd
+                                               d.rbContinue.Checked = Not stopAtEnd
                                                d.OK_Button.PerformClick()
                                            End Sub)
         f.ChangesMade = False ' as after a save: no prompt to save the last recording

@@ -82,7 +82,7 @@ Public Class ProgramTests
                           AddHandler dialog.Shown, enter
                           Try
                               f.TabControl1.SelectedIndex = 1
-                              f.Button1.PerformClick()
+                              f.btnChartAxes.PerformClick()
                               Assert.Null(failure)
                               Assert.True(stayed)
                               Assert.Equal(saved.Max, kept)

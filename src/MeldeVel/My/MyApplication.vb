@@ -5,7 +5,7 @@ Namespace My
             ' These handlers cover exceptions from other threads and the Windows Forms message
             ' loop, with the same serial-port filter.
             AddHandler AppDomain.CurrentDomain.UnhandledException, AddressOf UnhandledExceptionHandler
-            AddHandler Windows.Forms.Application.ThreadException, AddressOf TheadExceptionHandler
+            AddHandler Windows.Forms.Application.ThreadException, AddressOf ThreadExceptionHandler
             Global.MeldeVel.SplashScreen2.Show()
             Global.MeldeVel.SplashScreen2.Activate()
             ' Refresh paints the splash now, before the main form exists.
@@ -31,7 +31,7 @@ Namespace My
 
         End Sub
 
-        Private Sub TheadExceptionHandler(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
+        Private Sub ThreadExceptionHandler(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
             If e.Exception.StackTrace.Contains("System.IO.Ports.SerialStream") Then
             Else
                 FatalError.FatalExceptionDialog.Show(e.Exception)
