@@ -37,7 +37,8 @@ Public Class UpdatesTests
         For Each feed As String In {File.ReadAllText(FeedStub), compact}
             Check(feed, Sub(form)
                             Assert.Equal("New version available: 1.2.0.0", form._uxStatus.Text)
-                            Assert.True(form._uxDownloadButton.Visible)
+                            ' The worker shows the button after the status
+                            Assert.True(FormHost.WaitFor(Function() form._uxDownloadButton.Visible, 5000))
                         End Sub)
         Next
     End Sub
