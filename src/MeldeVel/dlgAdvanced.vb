@@ -236,7 +236,6 @@ Public Class dlgAdvanced
 
     Private Function get_sp_response(ByVal spd As SerialPortData, ByVal wait As Integer, ByVal Token As String) As String
 
-        Dim TmpLine As String = ""
         Dim TmpString As String = ""
 
         'Timer used to prevent lockup when target loop fails to execute due to error

@@ -23,12 +23,11 @@ Partial Public Class frmMain
     ''' then writes time and date labels on the bottom axis.
     ''' </summary>
     Private Sub DataTable2Chart()
-        Dim ra(1) As String
-        ra(0) = "DataPoint"
-        ra(1) = "Ch 1"
-        ' ColumnArray refers to the same array as ra: element 0 is the X column, and element 1 is
-        ' replaced with each series' Y column before filling.
-        Dim ColumnArray() As String = ra
+        ' Element 0 is the X column, and element 1 is replaced with each series' Y column before
+        ' filling.
+        Dim ColumnArray(1) As String
+        ColumnArray(0) = "DataPoint"
+        ColumnArray(1) = "Ch 1"
         Dim LabelCount, DisplayColCount As Integer
         Dim ncDS(23) As NDataSeriesCollection
 

@@ -350,15 +350,13 @@ Partial Public Class frmMain
 
         Dim channel As String
         Dim data As Boolean = False
-        Dim i, j As Integer
+        Dim i As Integer
 
         channel = ""
         cbocmsTrackCursor.Items.Clear()
         ' There is one combo item per chart series, in series order, so combo index i matches
         ' ncLine(i). ncLine must have an entry for every series.
         For i = 0 To ncChart.Series.Count - 1
-            For j = 0 To ncLine(i).Tags.Count - 1
-            Next
             ' Tags(2) holds the zero-based channel number and is shown one-based, so "2" gives
             ' "3-" followed by Tags(1).
             channel = (Val(ncLine(i).Tags(2)) + 1).ToString
@@ -439,8 +437,8 @@ Partial Public Class frmMain
         ' The prompt appears only when ChangesMade is set and NoDataPoints is False.
         If ChangesMade And NoDataPoints = False Then
 
-            Res = CType(MsgBox("Do you want to save changes to existing data?", _
-                      MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Exclamation, Nothing), MsgBoxResult)
+            Res = MsgBox("Do you want to save changes to existing data?", _
+                      MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Exclamation, Nothing)
 
             Select Case Res
 
@@ -493,8 +491,8 @@ Partial Public Class frmMain
             ' Start button -will start at beginning
             If ChangesMade Then
 
-                Res = CType(MsgBox("Do you want to save changes to existing data?", _
-                                   MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Exclamation, Nothing), MsgBoxResult)
+                Res = MsgBox("Do you want to save changes to existing data?", _
+                                   MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Exclamation, Nothing)
 
                 Select Case Res
 
@@ -549,8 +547,8 @@ Partial Public Class frmMain
 
             If ChangesMade Then
 
-                Res = CType(MsgBox("Do you want to save changes to existing data?", _
-                                   MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Exclamation, Nothing), MsgBoxResult)
+                Res = MsgBox("Do you want to save changes to existing data?", _
+                                   MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Exclamation, Nothing)
 
                 Select Case Res
 
@@ -631,7 +629,6 @@ Partial Public Class frmMain
         Dim res As System.Windows.Forms.DialogResult
         Dim usp As modRegistry.SerialPortData
         Dim NewTD, OldTD As TcData
-        Dim blinking As Boolean = False
 
 
         ' TD(Index) is read again after the dialog as the new settings, so the previous entry is
@@ -643,7 +640,6 @@ Partial Public Class frmMain
         OldDesc = tcc(Index).Description
         OldProc = tcc(Index).ProcessValue
         OldAmb = tcc(Index).AmbValue
-        blinking = tcc(Index).Active
 
         ' Used to remove too hot/cold when reconfigure
         EditChannel = Index

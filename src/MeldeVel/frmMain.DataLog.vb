@@ -12,12 +12,9 @@ Partial Public Class frmMain
         Dim i As Integer
         Dim CAxisProcColumn() As DataColumn
         Dim CAxisAmbColumn() As DataColumn
-        Dim tempProcessColumn As DataColumn
-        Dim tempAmbientColumn As DataColumn
         Dim tempPeColumn As DataColumn
         Dim tempDateColumn As DataColumn
         Dim tempTimeColumn As DataColumn
-        Dim tempString As String
 
         'create the datatable to hold the data
         '------------------------------------
@@ -59,13 +56,11 @@ Partial Public Class frmMain
                 CAxisProcColumn(i) = New DataColumn
                 CAxisAmbColumn(i) = New DataColumn
 
-                tempString = tcc(i).ProcUnits
-
                 With CAxisProcColumn(i)
                     .DataType = System.Type.GetType("System.String")
                     ' The column name carries the units saved above, so index 4 gives "5-P "
                     ' followed by that controller's process units.
-                    .ColumnName = Format(i + 1, "") & "-P " & tempString
+                    .ColumnName = Format(i + 1, "") & "-P " & tcc(i).ProcUnits
                     .Caption = "Process"
                 End With
 
@@ -73,9 +68,8 @@ Partial Public Class frmMain
 
                 If ChartDS(i).IncludeAmbient = True Then
 
-                    tempString = tcc(i).AmbUnits
                     With CAxisAmbColumn(i)
-                        .ColumnName = Format(i + 1, "") & "-A " & tempString
+                        .ColumnName = Format(i + 1, "") & "-A " & tcc(i).AmbUnits
                         .Caption = "Ambient"
                     End With
 
@@ -303,15 +297,10 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub SetupDataGridView()
 
-        Dim CAxisProcColumn(12) As DataColumn
-        Dim CAxisAmbColumn() As DataColumn
-        Dim tempProcessColumn As System.Data.DataColumn
-        Dim tempAmbientColumn As System.Data.DataColumn
         Dim tempPeColumn As DataColumn
         Dim tempDateColumn As DataColumn
         Dim tempTimeColumn As DataColumn
         Dim columnCounter As Integer
-        Dim tempString As String
 
         'set the NOdatapoints to true
         NoDataPoints = True
@@ -352,7 +341,6 @@ Partial Public Class frmMain
         With DataGridView1
 
             .DataSource = tblData
-            Dim auxcols As DataGridViewColumn
 
             For columnCounter = 0 To .Columns.Count - 1
 
@@ -451,7 +439,6 @@ Partial Public Class frmMain
         ' 27 columns.
         Dim varWidth(27) As Integer
         Dim i As Integer
-        Dim c As System.Data.DataColumn
 
         For i = 0 To DataGridView1.Columns.Count - 1
             DataGridView1.Columns(i).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
@@ -528,9 +515,7 @@ Partial Public Class frmMain
             ' for.
             For Each dcSv In tblData.Columns()
 
-                Dim s As String = dcSv.ColumnName
-
-                sb.Append(str).Append(s)
+                sb.Append(str).Append(dcSv.ColumnName)
                 str = SepChar
             Next
 
@@ -564,9 +549,6 @@ Partial Public Class frmMain
     Private Sub CSV2DataTable(ByVal FileName As String, ByVal SepChar As String)
 
         Dim xrow() As String
-        'create datarow to hold the retrieved data
-        Dim tblRowData As System.Data.DataRow = tblData.NewRow
-        Dim strline As String
         Dim fAbort As Boolean
         Dim iBeat As Integer
 
@@ -591,8 +573,6 @@ Partial Public Class frmMain
             ' We now do a comparison to solve the riddle of the first line.
 
             Do While reader.EndOfData = False  'Keep reading until we got to the end of it.
-
-                strline = ""
 
                 ' TextFieldParser skips blank lines, so the empty lines written after the legend
                 ' never reach this loop.

@@ -12,7 +12,6 @@ Imports Nevron.Chart
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents mDialog1 As System.Windows.Forms.Form
     Private WithEvents cWatcher As System.Management.ManagementEventWatcher
     Private WithEvents dWatcher As System.Management.ManagementEventWatcher
 
@@ -343,15 +342,12 @@ Partial Public Class frmMain
     Private Sub mtsExportChart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mtsExportChart.Click
         'create new instance before showing as dialog
         ExportImage = New SollaTra.lib.ExportGraph
-        ' mDialog1 is declared WithEvents, so assigning the export form to it hooks that form's
-        ' events.
         If ExportImage IsNot Nothing Then
             ExportImage.ChartObject = ncControl
         End If
         Me.Refresh()
-        mDialog1 = ExportImage
-        mDialog1.ShowDialog()
-        mDialog1.Dispose()
+        ExportImage.ShowDialog()
+        ExportImage.Dispose()
     End Sub
 #End Region
 #Region "Print"

@@ -268,7 +268,6 @@ Partial Public Class frmMain
                     ' default.
                     spd.SP.Write("P" & Chr(13))
                     Dim rstr = get_sp_response(spd, 1000, ">").Trim
-                    Dim sep0 As Char() = {"."}
                     Dim result As String() = rstr.Split(sep, 2)
                     ' Counts digits after the last "." in the first token. For "12.345 psi", the
                     ' length is 6 and the index of "." is 2, so 6 - 2 - 1 = 3. A whole number has
@@ -306,7 +305,6 @@ Partial Public Class frmMain
                     spd.UnitBaseUnits = values(3)
                     spd.SP.Write("P" & Chr(13))
                     Dim rstr = get_sp_response(spd, 1000, ">").Trim
-                    Dim sep0 As Char() = {"."}
                     Dim result As String() = rstr.Split(sep, 2)
                     Dim endLen As Integer = If(result(0).Contains("."), result(0).Length - result(0).LastIndexOf("."c) - 1, 0)
                     spd.UnitDPlaces = endLen.ToString
@@ -336,7 +334,6 @@ Partial Public Class frmMain
                     spd.UnitBaseUnits = values(3)
                     spd.SP.Write("P" & Chr(13))
                     Dim rstr = get_sp_response(spd, 1000, ">").Trim
-                    Dim sep0 As Char() = {"."}
                     Dim result As String() = rstr.Split(sep, 2)
                     Dim endLen As Integer = If(result(0).Contains("."), result(0).Length - result(0).LastIndexOf("."c) - 1, 0)
                     spd.UnitDPlaces = endLen.ToString
@@ -364,7 +361,6 @@ Partial Public Class frmMain
                     spd.UnitBaseUnits = values(3)
                     spd.SP.Write("P" & Chr(13))
                     Dim rstr = get_sp_response(spd, 1000, ">").Trim
-                    Dim sep0 As Char() = {"."}
                     Dim result As String() = rstr.Split(sep, 2)
                     Dim endLen As Integer = If(result(0).Contains("."), result(0).Length - result(0).LastIndexOf("."c) - 1, 0)
                     spd.UnitDPlaces = endLen.ToString
@@ -400,7 +396,6 @@ Partial Public Class frmMain
                     spd.UnitBaseUnits = values(3)
                     spd.SP.Write("P" & Chr(13))
                     Dim rstr = get_sp_response(spd, 1000, ">").Trim
-                    Dim sep0 As Char() = {"."}
                     Dim result As String() = rstr.Split(sep, 2)
                     Dim endLen As Integer = If(result(0).Contains("."), result(0).Length - result(0).LastIndexOf("."c) - 1, 0)
                     spd.UnitDPlaces = endLen.ToString
@@ -465,7 +460,6 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function get_sp_response(ByVal spd As SerialPortData, ByVal wait As Integer, ByVal Token As String) As String
 
-        Dim Rsp As String = ""
         Dim TmpRsp As String = ""
 
         ' tmrRsp is a Forms timer, so its Tick that sets TimeOut only runs through the DoEvents in
@@ -498,10 +492,6 @@ Partial Public Class frmMain
 
     Private Sub tmrXmit_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrXmit.Tick
 
-        Dim count As Integer = 0
-        Dim btime As Double
-        Dim ctime As Double
-
         ' Stopped while ports are written, so DoEvents in the loop cannot re-enter this handler.
         ' It restarts at the end with a 900 ms interval.
         tmrXmit.Interval = 900
@@ -509,13 +499,10 @@ Partial Public Class frmMain
         ' SPHits counts DataReceived events since the last poll tick.
         SPHits = 0
 
-        btime = Microsoft.VisualBasic.DateAndTime.Timer
-
         ' These exits happen after Stop, so the timer stays stopped until something restarts it.
         If USBThreadOpen Then Exit Sub
         If SpEventsOk = False Then Exit Sub
 
-        count = 0
         For Each spd As SerialPortData In USBSerialPorts
 
             Application.DoEvents()
@@ -538,7 +525,6 @@ Partial Public Class frmMain
             If (spd.UnitID.Contains("RH") And TickCount = 0) Or spd.UnitID.Contains("RH") = False Then
                 Try
                     spd.SP.Write(ParamRequest & Chr(13))
-                    count += 1
                 Catch ex As Exception
                     ' A failed write skips the remaining ports for this tick, but the timer is
                     ' still restarted.
@@ -554,8 +540,6 @@ Partial Public Class frmMain
         ' TickCount cycles 0, 1, 2, 3.
         If TickCount >= 4 Then TickCount = 0
         tmrXmit.Start()
-
-        ctime = Microsoft.VisualBasic.DateAndTime.Timer - btime
     End Sub
 
     Private Sub tmrRsp_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrRsp.Tick

@@ -36,13 +36,11 @@ Public Class ExportGraph
         Dim ff As ImageFormat
         Dim w, h As Integer
         Dim b As Bitmap
-        Dim pf As PixelFormat
 
         filter = String.Empty
         def = String.Empty
         ff = Nothing
         b = Nothing
-        pf = PixelFormat.Undefined
 
         Dim FileDialog As New SaveFileDialog()
 
@@ -121,10 +119,7 @@ Public Class ExportGraph
 
 
         Dim ImageFormat As INImageFormat = Nothing
-        Dim size As Object
-
-        size = New NSize(Convert.ToInt32(UpDnWidth.Value), Convert.ToInt32(UpDnHeight.Value))
-        Dim res As New NResolution()
+        Dim size As New NSize(Convert.ToInt32(UpDnWidth.Value), Convert.ToInt32(UpDnHeight.Value))
 
         ' Same index order as cboImage, matching the save cases above.
         Select Case cboImage.SelectedIndex
@@ -140,7 +135,7 @@ Public Class ExportGraph
                 ImageFormat = New NTiffImageFormat()
         End Select
 
-        ChartObject.ImageExporter.CopyToClipboard(CType(size, NSize), NResolution.ScreenResolution, ImageFormat)
+        ChartObject.ImageExporter.CopyToClipboard(size, NResolution.ScreenResolution, ImageFormat)
 
 
 

@@ -26,7 +26,7 @@ Namespace My
             Dim exc As Exception = CType(e.ExceptionObject, Exception)
             If exc.StackTrace.Contains("System.IO.Ports.SerialStream") Then
             Else
-                FatalError.FatalExceptionDialog.Show(CType(e.ExceptionObject, Exception))
+                FatalError.FatalExceptionDialog.Show(exc)
             End If
 
         End Sub
