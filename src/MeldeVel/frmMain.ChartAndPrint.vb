@@ -7,8 +7,8 @@ Partial Public Class frmMain
 
 #Region "Chart, Recording and Print Declarations"
     ''' <summary>
-    ''' Numbers of the tags each series carries. DataTable2Chart adds them as plain 0, 1 and 2 and
-    ''' UpdateLegends reads them back by number, so the values are fixed.
+    ''' Numbers of the tags each series carries; the legends, cursors and saved file read them back
+    ''' by these numbers.
     ''' </summary>
     Public Enum AttributeTag
         Axis = 0

@@ -88,16 +88,16 @@ Partial Public Class frmMain
                     If ChartDS(i).PlotProcLeftAxis Then
                         ' Tag 0 is the axis side, tag 1 the kind (process or ambient), and tag 2
                         ' the zero-based channel index.
-                        .Tags.Add(0, "Left")
+                        .Tags.Add(AttributeTag.Axis, "Left")
                         .DisplayOnAxis(StandardAxis.Left, True)
                         .DisplayOnAxis(StandardAxis.Right, False)
                     Else
-                        .Tags.Add(0, "Right")
+                        .Tags.Add(AttributeTag.Axis, "Right")
                         .DisplayOnAxis(StandardAxis.Left, False)
                         .DisplayOnAxis(StandardAxis.Right, True)
                     End If
-                    .Tags.Add(1, "Process")
-                    .Tags.Add(2, i.ToString)
+                    .Tags.Add(AttributeTag.ProcAmb, "Process")
+                    .Tags.Add(AttributeTag.ControlNo, i.ToString)
 
                 End With
                 ncDS(seriescolumnindex).Add(ncLine(seriescolumnindex).XValues, DataSeriesMask.XValues)  'LineX
@@ -132,16 +132,16 @@ Partial Public Class frmMain
                         .InteractivityStyle.Cursor.Type = CursorType.Default
                         .Id = seriescolumnindex
                         If ChartDS(i).PlotAmbLeftAxis Then
-                            .Tags.Add(0, "Left")
+                            .Tags.Add(AttributeTag.Axis, "Left")
                             .DisplayOnAxis(StandardAxis.Left, True)
                             .DisplayOnAxis(StandardAxis.Right, False)
                         Else
-                            .Tags.Add(0, "Right")
+                            .Tags.Add(AttributeTag.Axis, "Right")
                             .DisplayOnAxis(StandardAxis.Left, False)
                             .DisplayOnAxis(StandardAxis.Right, True)
                         End If
-                        .Tags.Add(1, "Ambient")
-                        .Tags.Add(2, i.ToString)
+                        .Tags.Add(AttributeTag.ProcAmb, "Ambient")
+                        .Tags.Add(AttributeTag.ControlNo, i.ToString)
                     End With
                     ncDS(seriescolumnindex).Add(ncLine(seriescolumnindex).XValues, DataSeriesMask.XValues)  'LineX
                     ncDS(seriescolumnindex).Add(ncLine(seriescolumnindex).Values, DataSeriesMask.YValues)  'LineY

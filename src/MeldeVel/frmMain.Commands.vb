@@ -357,10 +357,10 @@ Partial Public Class frmMain
         ' There is one combo item per chart series, in series order, so combo index i matches
         ' ncLine(i). ncLine must have an entry for every series.
         For i = 0 To ncChart.Series.Count - 1
-            ' Tags(2) holds the zero-based channel number and is shown one-based, so "2" gives
-            ' "3-" followed by Tags(1).
-            channel = (Val(ncLine(i).Tags(2)) + 1).ToString
-            cbocmsTrackCursor.Items.Add(channel + "-" + ncLine(i).Tags(1))
+            ' The ControlNo tag holds the zero-based channel number and is shown one-based, so "2"
+            ' gives "3-" followed by the ProcAmb tag.
+            channel = (Val(ncLine(i).Tags(AttributeTag.ControlNo)) + 1).ToString
+            cbocmsTrackCursor.Items.Add(channel + "-" + ncLine(i).Tags(AttributeTag.ProcAmb))
             data = True
         Next
 

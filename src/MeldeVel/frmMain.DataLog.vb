@@ -251,22 +251,21 @@ Partial Public Class frmMain
         ' Only ncLine entries below the series count are read, so entries left from an earlier,
         ' larger log are ignored.
         For i As Integer = 0 To ncChart.Series.Count - 1
-            ' Tags are read back by position in the order StartDataLog adds them: axis, process or
-            ' ambient, controller number, units. Item(2) is the controller index as text, so
-            ' adding a tag earlier in that sequence breaks every legend lookup.
-            tempControlIndex = Val(ncLine(i).Tags.Item(2))
+            ' Tags are read back by their AttributeTag numbers: axis, process or ambient,
+            ' controller number, units. ControlNo is the controller index as text.
+            tempControlIndex = Val(ncLine(i).Tags.Item(AttributeTag.ControlNo))
             txtLogLegend.Text = txtLogLegend.Text & ncLine(i).Name & " = " & _
                                tcc(tempControlIndex).Description & _
-                               "  " & ncLine(i).Tags.Item(1) & "  " & ncLine(i).Tags.Item(3) & _
-                               Chr(13) & Chr(10)
+                               "  " & ncLine(i).Tags.Item(AttributeTag.ProcAmb) & "  " & ncLine(i).Tags.Item(AttributeTag.Units) & _
+                               vbCrLf
             ' The log legend lists every series, while the chart legend lists only the visible
             ' ones.
             If ncLine(i).Visible Then
-                tempControlIndex = Val(ncLine(i).Tags.Item(2))
+                tempControlIndex = Val(ncLine(i).Tags.Item(AttributeTag.ControlNo))
                 txtCLegend.Text = txtCLegend.Text & ncLine(i).Name & " = " & _
                                tcc(tempControlIndex).Description & _
-                               "  " & ncLine(i).Tags.Item(1) & "  " & ncLine(i).Tags.Item(3) & _
-                               Chr(13) & Chr(10)
+                               "  " & ncLine(i).Tags.Item(AttributeTag.ProcAmb) & "  " & ncLine(i).Tags.Item(AttributeTag.Units) & _
+                               vbCrLf
             End If
         Next i
 
@@ -488,11 +487,11 @@ Partial Public Class frmMain
             ' in that row of the datatable as a new line in the file.
 
             'write the legend data (Name = Controller Description)
-            ts.WriteLine("Legend:" & Chr(13) & Chr(10))
+            ts.WriteLine("Legend:" & vbCrLf)
 
 
             For iline = 0 To ncChart.Series.Count - 1
-                cindex = Val(ncLine(iline).Tags.Item(2))
+                cindex = Val(ncLine(iline).Tags.Item(AttributeTag.ControlNo))
                 ' Series iline is paired with data column iline + 3, so chart series and
                 ' controller columns must be created in the same order. After a reload the
                 ' captions equal the column names, because only StartDataLog sets "Process" or
@@ -501,7 +500,7 @@ Partial Public Class frmMain
             Next iline
 
             'Write the sampling interval..
-            ts.WriteLine(Chr(13) & Chr(10))
+            ts.WriteLine(vbCrLf)
             ' The layout is legend, blank line, Interval line, header, rows, dashed line.
             ' CSV2DataTable needs the Interval line before the header.
             ts.WriteLine("Interval:" & SepChar & LogInterval.ToString & SepChar & "Seconds")

@@ -468,13 +468,13 @@ Partial Public Class frmMain
         LineIndex = cbomtsTrackCursor.SelectedIndex
         ' SelectedIndex is -1 when nothing is chosen, and ncLine must not be indexed with it.
         If LineIndex < 0 Then Exit Sub
-        ' Tags(2) holds a zero-based channel number and Tags(1) a label. For example, Tags(2) "3"
-        ' and Tags(1) "RH" show as "4-RH". Val returns 0 for text that is not a number, which
+        ' The ControlNo tag holds a zero-based channel number and the ProcAmb tag a label. For
+        ' example, "3" and "RH" show as "4-RH". Val returns 0 for text that is not a number, which
         ' shows as channel 1.
-        sChannel = (Val(ncLine(LineIndex).Tags(2)) + 1).ToString
+        sChannel = (Val(ncLine(LineIndex).Tags(AttributeTag.ControlNo)) + 1).ToString
         If mtsTrackCursor.Checked = True Then
             ' The channel label changes only while the tracking cursor is on.
-            lblChannel.Text = sChannel + "-" + ncLine(LineIndex).Tags(1)
+            lblChannel.Text = sChannel + "-" + ncLine(LineIndex).Tags(AttributeTag.ProcAmb)
         End If
     End Sub
 
@@ -512,8 +512,8 @@ Partial Public Class frmMain
         ' Combo item i stands for ncLine(i), so the combo order must follow the series order. The
         ' list is rebuilt on every opening so it matches the current series.
         For i As Integer = 0 To ncChart.Series.Count - 1
-            sChannel = (Val(ncLine(i).Tags(2)) + 1).ToString
-            cbomtsTrackCursor.Items.Add(sChannel + "-" + ncLine(i).Tags(1))
+            sChannel = (Val(ncLine(i).Tags(AttributeTag.ControlNo)) + 1).ToString
+            cbomtsTrackCursor.Items.Add(sChannel + "-" + ncLine(i).Tags(AttributeTag.ProcAmb))
             bChanged = True
         Next
         If bChanged Then

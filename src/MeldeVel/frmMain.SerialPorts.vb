@@ -31,18 +31,18 @@ Partial Public Class frmMain
 
         ' The reply to the bare space+CR is discarded. Only the reply to the following ENQ is
         ' tested for "USB".
-        spd.SP.Write(" " & Chr(13))
+        spd.SP.Write(" " & vbCr)
         rsp = get_sp_response(spd, 500, ">").Trim
-        spd.SP.Write("ENQ" & Chr(13))
+        spd.SP.Write("ENQ" & vbCr)
         rsp = get_sp_response(spd, 500, ">").Trim
 
         ' Second attempt at 38400. The port keeps whichever speed finally answered, and later
         ' polling uses it.
         If rsp.Contains("USB") = False Then
             spd.SP.BaudRate = 38400
-            spd.SP.Write(" " & Chr(13))
+            spd.SP.Write(" " & vbCr)
             rsp = get_sp_response(spd, 500, ">").Trim
-            spd.SP.Write("ENQ" & Chr(13))
+            spd.SP.Write("ENQ" & vbCr)
             rsp = get_sp_response(spd, 500, ">").Trim
         End If
 
@@ -54,7 +54,7 @@ Partial Public Class frmMain
             spd.SP.BaudRate = 115200
 
             System.Threading.Thread.Sleep(1000)
-            spd.SP.Write(" " & Chr(13))
+            spd.SP.Write(" " & vbCr)
             rsp = get_sp_response(spd, 500, ">").Trim
             ' Waits up to about 1 s, then 1.5 s, then 2.5 s extra for a reply containing "@"
             ' before trying ENQ at 115200.
@@ -70,7 +70,7 @@ Partial Public Class frmMain
                 spd.SP.ReadExisting()
             End If
 
-            spd.SP.Write("ENQ" & Chr(13))
+            spd.SP.Write("ENQ" & vbCr)
             rsp = get_sp_response(spd, 500, ">").Trim
         End If
 
@@ -84,11 +84,11 @@ Partial Public Class frmMain
         ' Normalises line ends to CR and strips the trailing CR and ">" prompt, so the last Split
         ' element is data rather than the prompt.
         rsp = rsp.Replace(vbCrLf, vbCr)
-        rsp = rsp.TrimEnd(ChrW(13), ChrW(62))
+        rsp = rsp.TrimEnd(ControlChars.Cr, ">"c)
 
         ' A single-line reply, even one containing "USB", returns False.
-        If rsp.Contains(ChrW(13)) Then
-            ary = rsp.Split(ChrW(13))
+        If rsp.Contains(ControlChars.Cr) Then
+            ary = rsp.Split(ControlChars.Cr)
             spd.UnitID = ary(0)
             If ary.Length > 2 Then
                 spd.UnitBaseUnits = ary(2)
@@ -266,7 +266,7 @@ Partial Public Class frmMain
                     spd.UnitBaseUnits = values(3)
                     ' "P" returns a reading. Its decimal places set UnitDPlaces, replacing the "2"
                     ' default.
-                    spd.SP.Write("P" & Chr(13))
+                    spd.SP.Write("P" & vbCr)
                     Dim rstr = get_sp_response(spd, 1000, ">").Trim
                     Dim result As String() = rstr.Split(sep, 2)
                     ' Counts digits after the last "." in the first token. For "12.345 psi", the
@@ -303,7 +303,7 @@ Partial Public Class frmMain
                     Dim sep As Char() = {" "}
                     Dim values As String() = ary(2).Split(sep, 4)
                     spd.UnitBaseUnits = values(3)
-                    spd.SP.Write("P" & Chr(13))
+                    spd.SP.Write("P" & vbCr)
                     Dim rstr = get_sp_response(spd, 1000, ">").Trim
                     Dim result As String() = rstr.Split(sep, 2)
                     Dim endLen As Integer = If(result(0).Contains("."), result(0).Length - result(0).LastIndexOf("."c) - 1, 0)
@@ -332,7 +332,7 @@ Partial Public Class frmMain
                     Dim sep As Char() = {" "}
                     Dim values As String() = ary(2).Split(sep, 4)
                     spd.UnitBaseUnits = values(3)
-                    spd.SP.Write("P" & Chr(13))
+                    spd.SP.Write("P" & vbCr)
                     Dim rstr = get_sp_response(spd, 1000, ">").Trim
                     Dim result As String() = rstr.Split(sep, 2)
                     Dim endLen As Integer = If(result(0).Contains("."), result(0).Length - result(0).LastIndexOf("."c) - 1, 0)
@@ -359,7 +359,7 @@ Partial Public Class frmMain
                     Dim sep As Char() = {" "}
                     Dim values As String() = ary(2).Split(sep, 4)
                     spd.UnitBaseUnits = values(3)
-                    spd.SP.Write("P" & Chr(13))
+                    spd.SP.Write("P" & vbCr)
                     Dim rstr = get_sp_response(spd, 1000, ">").Trim
                     Dim result As String() = rstr.Split(sep, 2)
                     Dim endLen As Integer = If(result(0).Contains("."), result(0).Length - result(0).LastIndexOf("."c) - 1, 0)
@@ -394,7 +394,7 @@ Partial Public Class frmMain
                     Dim sep As Char() = {" "}
                     Dim values As String() = ary(2).Split(sep, 4)
                     spd.UnitBaseUnits = values(3)
-                    spd.SP.Write("P" & Chr(13))
+                    spd.SP.Write("P" & vbCr)
                     Dim rstr = get_sp_response(spd, 1000, ">").Trim
                     Dim result As String() = rstr.Split(sep, 2)
                     Dim endLen As Integer = If(result(0).Contains("."), result(0).Length - result(0).LastIndexOf("."c) - 1, 0)
@@ -443,7 +443,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function get_unit_param(ByVal spd As SerialPortData, ByVal Param As String) As String
 
-        spd.SP.Write(Param & Chr(13))
+        spd.SP.Write(Param & vbCr)
         Dim rsp As String = get_sp_response(spd, 1000, ">").Trim
         If rsp.Contains("=") = False Then Return ""
 
@@ -524,7 +524,7 @@ Partial Public Class frmMain
             ' about every 3.6 s. Other probes are polled every tick.
             If (spd.UnitID.Contains("RH") And TickCount = 0) Or spd.UnitID.Contains("RH") = False Then
                 Try
-                    spd.SP.Write(ParamRequest & Chr(13))
+                    spd.SP.Write(ParamRequest & vbCr)
                 Catch ex As Exception
                     ' A failed write skips the remaining ports for this tick, but the timer is
                     ' still restarted.
