@@ -73,8 +73,8 @@ Module modRegistry
     Private Const SettingsValue As String = "Settings"
 
     ''' <summary>
-    ''' Loads the settings saved by PutSettings. Without saved settings every channel starts empty
-    ''' with defaults that let each job start.
+    ''' Loads the settings saved by PutSettings. Without saved settings every channel starts empty,
+    ''' with the values of SetDefaults.
     ''' </summary>
     Public Sub GetSettings()
         Dim i As Integer = 0
