@@ -32,7 +32,7 @@ Partial Public Class frmMain
         Dim ncDS(23) As NDataSeriesCollection
 
         Dim rowValue As Date
-        Dim column, i As Integer
+        Dim row, i As Integer
         Dim seriescolumnindex As Integer
         MaxChartXLabels = 5
         ' With MaxDataPoints = 1000 and 5 labels, this gives 200 data points between labels and
@@ -163,15 +163,15 @@ Partial Public Class frmMain
         XLabelDPCount = 0
 
         'Process each data point in the data table.
-        For column = 0 To TotalDPCount - 1
+        For row = 0 To TotalDPCount - 1
             'Counting through data rows, not points
 
-            If column = 0 Then
+            If row = 0 Then
                 XLabelDPCount = 0
             Else
                 ' With 200 points per label, labels fall on rows 0, 200, 400 and so on, as the axis
                 ' places them.
-                XLabelDPCount = column Mod DataPointsBetweenXTicks
+                XLabelDPCount = row Mod DataPointsBetweenXTicks
             End If
             LabelCount = ncChart.Axis(StandardAxis.Bottom).Labels.Count
 
@@ -181,7 +181,7 @@ Partial Public Class frmMain
             ' are added.
             If LabelCount < DisplayColCount AndAlso XLabelDPCount = 0 Then
                 Try
-                    rowValue = CDate("#" + tblData.Rows(column).Item(1) + " " + tblData.Rows(column).Item(2) + "#")
+                    rowValue = CDate("#" + tblData.Rows(row).Item(1) + " " + tblData.Rows(row).Item(2) + "#")
                 Catch ex As Exception
                     MsgBox("Error reading from data log table:  Invalid date format.", MsgBoxStyle.Exclamation)
                     Cursor = Cursors.Default
