@@ -1,5 +1,5 @@
 ''' <summary>
-''' Settings kept between runs, the channel jobs of the Channels menu and the channel's own menu,
+''' Settings kept between runs, the channel commands of the Channels menu and the channel's own menu,
 ''' the Help menu and the fatal error dialog, through frmMain as the program makes it.
 ''' </summary>
 Public Class ProgramTests
