@@ -36,7 +36,6 @@ namespace Nevron.Chart
         readonly Dictionary<int, string> tags = new Dictionary<int, string>();
         public void Add(int key, string value) { tags[key] = value; }
         public string this[int key] { get { string v; return tags.TryGetValue(key, out v) ? v : null; } }
-        public int Count { get { return tags.Count; } }
     }
 
     public class NStrokeStyle
