@@ -3,8 +3,10 @@
 // folder. It has only what frmMain.Start_USB_Watcher uses: a watcher for a WQL
 // __InstanceCreationEvent or __InstanceDeletionEvent query, Start, Stop and EventArrived.
 // A "device" is an FTDI adapter entry under HKLM\SYSTEM\CurrentControlSet\Enum\FTDIBUS, which the
-// sensor stand-in (stubs/Sensor) writes when it plugs in and deletes when it unplugs. The watcher
-// polls that key and raises EventArrived on a pool thread, as WMI raises it on one of its own.
+// sensor stand-in (stubs/Sensor) writes when it plugs in and deletes when it unplugs. The watchers
+// share one poll of that key and raise EventArrived on a pool thread, as WMI raises it on one of its
+// own.
+using System.Collections.Generic;
 using System.Linq;
 using System.Threading;
 using Microsoft.Win32;
@@ -21,9 +23,12 @@ namespace System.Management
     public class ManagementEventWatcher : IDisposable
     {
         const string Bus = @"SYSTEM\CurrentControlSet\Enum\FTDIBUS";
+        // One poll for all started watchers, so a creation watcher has seen a removal by the time
+        // the deletion watcher reports it, as WMI reports each event to every watcher.
+        static readonly List<ManagementEventWatcher> started = new List<ManagementEventWatcher>();
+        static Timer timer;
+        static string[] seen, last;
         readonly bool creation;
-        Timer timer;
-        string[] seen, last;
 
         public event EventArrivedEventHandler EventArrived;
 
@@ -34,15 +39,27 @@ namespace System.Management
 
         public void Start()
         {
-            if (timer != null) return;
-            seen = last = Devices();
-            timer = new Timer(Poll, null, 500, 500);
+            lock (started)
+            {
+                if (started.Contains(this)) return;
+                if (timer == null)
+                {
+                    seen = last = Devices();
+                    timer = new Timer(Poll, null, 500, 500);
+                }
+                started.Add(this);
+            }
         }
 
         public void Stop()
         {
-            if (timer != null) timer.Dispose();
-            timer = null;
+            lock (started)
+            {
+                started.Remove(this);
+                if (started.Count > 0 || timer == null) return;
+                timer.Dispose();
+                timer = null;
+            }
         }
 
         public void Dispose() { Stop(); }
@@ -55,18 +72,26 @@ namespace System.Management
 
         // A change counts once two polls in a row agree, so an entry is reported only after the
         // stand-in has finished writing it.
-        void Poll(object state)
+        static void Poll(object state)
         {
             try
             {
-                var now = Devices();
-                bool stable = now.SequenceEqual(last);
-                last = now;
-                if (!stable || now.SequenceEqual(seen)) return;
-                bool raise = creation ? now.Except(seen).Any() : seen.Except(now).Any();
-                seen = now;
-                var h = EventArrived;
-                if (raise && h != null && timer != null) h(this, new EventArrivedEventArgs());
+                ManagementEventWatcher[] raise;
+                lock (started)
+                {
+                    var now = Devices();
+                    bool stable = now.SequenceEqual(last);
+                    last = now;
+                    if (!stable || now.SequenceEqual(seen)) return;
+                    bool added = now.Except(seen).Any(), removed = seen.Except(now).Any();
+                    seen = now;
+                    raise = started.Where(w => w.creation ? added : removed).ToArray();
+                }
+                foreach (var w in raise)
+                {
+                    var h = w.EventArrived;
+                    if (h != null) h(w, new EventArrivedEventArgs());
+                }
             }
             catch (Exception) { }
         }
