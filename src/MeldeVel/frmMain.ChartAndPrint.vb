@@ -204,12 +204,15 @@ Partial Public Class frmMain
         SetChartCursor()
     End Sub
 
+    ' The floating and tracking cursors exclude each other: turning one on turns the other off
     Public Sub FloatingDataCursor(ByVal OnOff As Boolean)
         m_FloatCursor = OnOff
+        If OnOff Then m_TrackCursor = False
     End Sub
 
     Public Sub TrackingDataCursor(ByVal OnOff As Boolean)
         m_TrackCursor = OnOff
+        If OnOff Then m_FloatCursor = False
     End Sub
 
     Private Sub SetChartCursor()

@@ -209,6 +209,15 @@ Public Class ChartTests
                                Assert.Equal("Point: " & n, f.lblCursorPoint.Text)
                                Assert.Equal(Table(f).Rows(n).Item(1) & " " & Table(f).Rows(n).Item(2), f.lblCursorX.Text)
                                Assert.Equal("Value: " & f.ncControl.ValueAt(StandardAxis.PrimaryY, a).ToString("0.0"), f.lblCursorY.Text)
+
+                               ' The tracking cursor, chosen after it, reads its line (2-P) at the point under the mouse
+                               CallPrivate(f, "mtsChart_DropDownOpening", f.mtsChart, EventArgs.Empty)
+                               f.cbomtsTrackCursor.SelectedIndex = 2
+                               CallPrivate(f, "mtsChart_DropDownClosed", f.mtsChart, EventArgs.Empty)
+                               f.mtsTrackCursor.PerformClick()
+                               Mouse(f, "ncControl_MouseMove", a)
+                               Assert.Equal("Point: " & n, f.lblCursorPoint.Text)
+                               Assert.Equal("Value: " & f.ncLine(2).Values.ValueFormatter.FormatValue(f.ncLine(2).Values(n)), f.lblCursorY.Text)
                            End Sub)
     End Sub
 
